@@ -1,0 +1,21 @@
+namespace DorroRo.Domain
+{
+	/// <summary>
+	/// Severity of an interaction.
+	/// INTERACTIONSEVERITYTYPE_TAKE_INTO_ACCOUNT : take into account
+	/// INTERACTIONSEVERITYTYPE_PRECAUTION_USE : precaution for use
+	/// INTERACTIONSEVERITYTYPE_DISADVISES_ASSOCIATION : disadvises associations
+	/// INTERACTIONSEVERITYTYPE_CONTRAINDICATIONS : contraindications
+	/// </summary>
+	public enum InteractionSeverityType
+	{
+		/// <summary>
+		/// Ascending severity, from TAKE_INTO_ACCOUNT as 0 to CONTRAINDICATIONS as 3.
+		/// </summary>
+		INTERACTIONSEVERITYTYPE_JNULL = -1,
+		INTERACTIONSEVERITYTYPE_TAKE_INTO_ACCOUNT,
+		INTERACTIONSEVERITYTYPE_PRECAUTION_USE,
+		INTERACTIONSEVERITYTYPE_DISADVISES_ASSOCIATION,
+		INTERACTIONSEVERITYTYPE_CONTRAINDICATIONS,
+	}
+}

@@ -1,0 +1,16 @@
+namespace DorroRo.Domain
+{
+	public enum MarketStatus
+	{
+		/// <summary>
+		/// Positional codes, from AVAILABLE as 0 to PHARMACO_ONEYEAR as 5.
+		/// </summary>
+		MARKETSTATUS_JNULL = -1,
+		MARKETSTATUS_AVAILABLE,
+		MARKETSTATUS_DELETED,
+		MARKETSTATUS_PHARMACO,
+		MARKETSTATUS_NEW,
+		MARKETSTATUS_DELETED_ONEYEAR,
+		MARKETSTATUS_PHARMACO_ONEYEAR,
+	}
+}
