@@ -29,7 +29,7 @@ Public Class clsWindowMessaging
 
     ' NATIVE WINDOWS FUNCTIONS 
     Private Declare Function RegisterWindowMessage Lib "user32" Alias "RegisterWindowMessageA" (ByVal lpString As String) As IntPtr
-    Private Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As IntPtr
+    Private Declare Function FindWindow Lib "user32" Alias "FindWindowA" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpClassName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpWindowName As String) As IntPtr
     ''' <summary>
     ''' PostMessage queues the message and returns at once, so the sender never learns whether the
     ''' receiver handled it.
