@@ -9,10 +9,10 @@ CREATE TABLE MEDICAMENT (
   CIP13 TEXT COLLATE NOCASE, CIP TEXT COLLATE NOCASE, USER INTEGER);
 
 INSERT INTO TRTTYPE (LIBELLE, ATC, CIP13, MED, POSOTEXTE, DCI, LABO, BULK, USER) VALUES
-  ('Hypertension', 'C09AA05', '3400930000011', 'RAMIPRIL 5 mg cp', '1 comprimé le matin pendant 1 mois', 'ramipril', '', '1;10000000;000;0010;1', 1),
-  ('Hypertension', 'C08CA01', '3400930000035', 'AMLODIPINE 5 mg gél', '1 gélule le soir pendant 1 mois', 'amlodipine', '', '1;00100000;000;0010;1', 1);
+  ('Phlébite', 'B01AA03', '3400930003015', 'WARFARINE EXEMPLE 5 mg cp sécable', '1 comprimé le matin pendant 1 mois', 'warfarine', '', '1;10000000;000;0010;1', 1),
+  ('Phlébite', 'A02BC01', '3400930006016', 'OMÉPRAZOLE EXEMPLE 20 mg gél gastrorésistante', '1 gélule le soir pendant 1 mois', 'oméprazole', '', '1;00100000;000;0010;1', 1);
 
 INSERT INTO MEDICAMENT (LIB, POSOLOGIE, BULK, CIP13, CIP, USER) VALUES
-  ('RAMIPRIL 5 mg cp', '1 comprimé le matin pendant 1 mois', '1;10000000;000;0010;1', '3400930000011', '3000001', 1),
-  ('PARACETAMOL 500 mg cp', '2 comprimés 3 fois par jour pendant 7 jours', '2;10101000;000;7000;1', '3400930000028', '3000002', 1),
-  ('RAMIPRIL 5 mg cp', '1 comprimé matin et soir pendant 1 mois', '1;10100000;000;0010;1', '3400930000011', '3000001', 1);
+  ('WARFARINE EXEMPLE 5 mg cp sécable', '1 comprimé le matin pendant 1 mois', '1;10000000;000;0010;1', '3400930003015', '3000301', 1),
+  ('PARACÉTAMOL EXEMPLE 500 mg cp', '2 comprimés 3 fois par jour pendant 7 jours', '2;10101000;000;7000;1', '3400930001011', '3000101', 1),
+  ('WARFARINE EXEMPLE 5 mg cp sécable', '1 comprimé matin et soir pendant 1 mois', '1;10100000;000;0010;1', '3400930003015', '3000301', 1);

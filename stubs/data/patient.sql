@@ -30,21 +30,21 @@ INSERT INTO ADMIN VALUES (1, 'DUPONT', 'Marie', 'F', '1958-04-12', NULL, 68, 165
 INSERT INTO ADMIN VALUES (2, 'MARTIN', 'Paul', 'M', '1975-09-30', NULL, 82, 178, 95, 90, 0, 1);
 
 INSERT INTO X_PAT_VIDAL (NUMPA, DICO, CODE, LIBELLE) VALUES
-  (1, 10, '120', 'Pénicillines'),
-  (1, 11, 'I10', 'Hypertension essentielle'),
-  (1, 11, 'E11', 'Diabète de type 2'),
-  (2, 10, '45', 'Acide acétylsalicylique'),
-  (2, 11, 'J45', 'Asthme');
+  (1, 10, '2', 'Allergie aux pénicillines'),
+  (1, 11, 'I80', 'Phlébite et thrombophlébite'),
+  (1, 11, 'K21', 'Reflux gastro-œsophagien'),
+  (2, 10, '1', 'Allergie à l''aspirine et aux AINS'),
+  (2, 11, 'M06', 'Autres polyarthrites rhumatoïdes');
 
 -- An earlier prescription of patient 1 (user 1), with its chronic line; ORDOCHRONIQUE is left
 -- NULL on the second row, as rows written before that column was filled.
 INSERT INTO PRESCRIP (VERSION, NUMPA, DATEP, DATEF, ALD, INDICATION, ATC, CIP13, MED, POSOTEXTE, DCI, LABO,
   ORDOCHRONIQUE, MINUTES, OUVERTE, IDNAT, BULK, USER, CHRONIQUE, ARRET) VALUES
-  ('', 1, '2024-01-15', '2024-02-14', 0, 'Hypertension', 'C09AA05', '3400930000011', 'RAMIPRIL 5 mg cp',
-   '1 comprimé le matin pendant 1 mois', 'ramipril', '', 'Hypertension', 600, 1, '991004219', '1;10000000;000;0010;1', 1, 1, 0),
-  ('', 1, '2024-01-15', '2024-01-22', 0, '', 'N02BE01', '3400930000028', 'PARACETAMOL 500 mg cp',
+  ('', 1, '2024-01-15', '2024-02-14', 0, 'Phlébite', 'B01AA03', '3400930003015', 'WARFARINE EXEMPLE 5 mg cp sécable',
+   '1 comprimé le matin pendant 1 mois', 'warfarine', '', 'Phlébite', 600, 1, '991004219', '1;10000000;000;0010;1', 1, 1, 0),
+  ('', 1, '2024-01-15', '2024-01-22', 0, '', 'N02BE01', '3400930001011', 'PARACÉTAMOL EXEMPLE 500 mg cp',
    '2 comprimés 3 fois par jour pendant 7 jours', 'paracétamol', '', NULL, 600, 1, '991004219', '2;10101000;000;7000;1', 1, 0, 0);
 INSERT INTO ORDOCHRONIQUE (NUMPA, DATEF, ALD, INDICATION, ATC, CIP13, MED, POSOTEXTE, DCI, LABO, LIBELLE, BULK, USER, ARRET) VALUES
-  (1, '2024-02-14', 0, 'Hypertension', 'C09AA05', '3400930000011', 'RAMIPRIL 5 mg cp',
-   '1 comprimé le matin pendant 1 mois', 'ramipril', '', 'Hypertension', '1;10000000;000;0010;1', 1, 0);
-INSERT INTO X_PAT_CHRONIQUE (NUMPA, CIP) VALUES (1, '3400930000011');
+  (1, '2024-02-14', 0, 'Phlébite', 'B01AA03', '3400930003015', 'WARFARINE EXEMPLE 5 mg cp sécable',
+   '1 comprimé le matin pendant 1 mois', 'warfarine', '', 'Phlébite', '1;10000000;000;0010;1', 1, 0);
+INSERT INTO X_PAT_CHRONIQUE (NUMPA, CIP) VALUES (1, '3400930003015');
