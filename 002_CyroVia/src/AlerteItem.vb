@@ -45,3 +45,14 @@ Public Class AlerteItem
 
     End Sub
 End Class
+
+''' <summary>
+''' Kind of an alert, as the Job checks number them.
+''' </summary>
+Public Enum eTypeAlert
+    redondance = 0
+    interaction = 1
+    allergie = 2
+    contreindication = 3
+    donneepatient = 4
+End Enum

@@ -29,9 +29,7 @@ Module BCB32
     End Function
 
     ''' <summary>
-    ''' This binds the same export as the CheckPosologie2_Bcb declared further down. VB chooses
-    ''' between the two by the argument types at the call site, for example a String Sexe or a Long
-    ''' Sexe. In this one the duration, age, weight and height are 32-bit Integer. Quantite is a
+    ''' The duration, age, weight and height are 32-bit Integer and Sexe is a String. Quantite is a
     ''' Single, so a Double such as 0.1 narrows implicitly and is passed as the nearest Single,
     ''' 0.100000001.
     ''' </summary>
@@ -167,13 +165,6 @@ Module BCB32
     End Function
 
     <DllImport("bcb32.dll", CharSet:=CharSet.Ansi, EntryPoint:="PosoLoad_Bcb")> Function PosoLoad_Bcb(ByVal Code As String, ByVal TypePoso As String) As Integer
-    End Function
-    ''' <summary>
-    ''' This is the second binding of the CheckPosologie2_Bcb export. Here Pendant, CodeDuree, Age,
-    ''' Poids and Taille are VB Long, which is 64 bits, and Sexe is numeric rather than a String.
-    ''' Which overload runs depends only on the argument types at the call site.
-    ''' </summary>
-    <DllImport("bcb32.dll", CharSet:=CharSet.Ansi, EntryPoint:="CheckPosologie2_Bcb")> Function CheckPosologie2_Bcb(ByVal CodeCIP As String, ByVal Quantite As Single, ByVal CodeUP As Integer, ByVal Pendant As Long, ByVal CodeDuree As Long, ByVal Terrain As String, ByVal Sexe As Long, ByVal Age As Long, ByVal Poids As Long, ByVal Taille As Long, ByVal MessageDuree As String, ByVal MessageQuantite As String) As Integer
     End Function
     <DllImport("bcb32.dll", CharSet:=CharSet.Ansi, EntryPoint:="UnitesPrisesProduit_Bcb")> Function UnitesPrisesProduit_Bcb(ByVal CodeCIP As String, ByVal Code1 As String, ByVal Code2 As String) As Integer
     End Function

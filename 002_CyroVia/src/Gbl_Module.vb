@@ -10,9 +10,6 @@ Imports System.Text
 Imports System.ComponentModel
 Imports System.Collections.ObjectModel
 Imports System.Text.RegularExpressions
-Imports CyroVia.Classes
-Imports CyroVia.Forms
-Imports CyroVia.Views
 Imports Telerik.WinControls.UI
 Imports System.Threading
 
@@ -1571,18 +1568,18 @@ HandleError:
             End If
 
             Select Case .ThePatient.Allaitement
-                Case DorroRo.Domain.Breastfeeding.Sincere
+                Case DorroRo.Domain.Breastfeeding.BREASTFEEDING_ALL
                     LesPathosDuPatient.Add(New PathoItem("Allaitement sans précision", "LAIT", 14, -1))
-                Case DorroRo.Domain.Breastfeeding.Infant
+                Case DorroRo.Domain.Breastfeeding.BREASTFEEDING_LESS_THAN_ONE_MONTH
                     LesPathosDuPatient.Add(New PathoItem("Allaitement d'un enfant de moins d'1 mois", "LAIT", 14, -1))
-                Case DorroRo.Domain.Breastfeeding.Older_Infant
+                Case DorroRo.Domain.Breastfeeding.BREASTFEEDING_MORE_THAN_ONE_MONTH
                     LesPathosDuPatient.Add(New PathoItem("Allaitement d'un enfant de plus d'1 mois", "LAIT", 14, -1))
             End Select
 
             Select Case .ThePatient.hepatic
-                Case DorroRo.Domain.HepaticInsufficiency.Mild
+                Case DorroRo.Domain.HepaticInsufficiency.HEPATICINSUFFICIENCY_MODERATE
                     LesPathosDuPatient.Add(New PathoItem("Insuffisance hépatique modérée", "HEPATIC", 14, -1))
-                Case DorroRo.Domain.HepaticInsufficiency.Severe
+                Case DorroRo.Domain.HepaticInsufficiency.HEPATICINSUFFICIENCY_SEVERE
                     LesPathosDuPatient.Add(New PathoItem("Insuffisance hépatique sévère", "HEPATIC", 14, -1))
             End Select
 
@@ -1621,7 +1618,7 @@ HandleError:
 
     Public VersionInterface As String = "2.80.6"
     Public DateDeLaPrescription As Date = Today
-    Public Test As New Forms.LAPWrapper
+    Public Test As New LAPWrapper
     Public ShamanMsgClass As clsWindowMessaging
 #End Region
 
@@ -1675,5 +1672,31 @@ HandleError:
 
     End Sub
 
+
+    ''' <summary>Contrôle des interactions de la prescription, avec les traitements en cours si AvecEnCours</summary>
+    ''' <remarks>Chaque produit nommé par une interaction est marqué (alerte = 1) et ajouté à lesAlertes.</remarks>
+    Public Function CheckInteractionPrescrip(ByVal Prescription As Collection(Of PrescriptionItem), ByVal AvecEnCours As Boolean) As String
+        Dim Liste As New Collection(Of PrescriptionItem)
+        Dim Texte As String
+        For Each PI As PrescriptionItem In Prescription
+            Liste.Add(PI)
+        Next
+        If AvecEnCours Then
+            For Each PI As PrescriptionItem In LesProduitsEnCours
+                If Not ProduitEnCours_DejaPresentDansPrescription(PI.CIP13, PI.Posologie) Then Liste.Add(PI)
+            Next
+        End If
+        If LesPathosDuPatient Is Nothing Then LesPathosDuPatient = New ObservableCollection(Of PathoItem)
+        Texte = GblShLAP.Verif_Interactions(Liste, LesPathosDuPatient)
+        For Each Ligne As String In Split(Texte, vbCrLf)
+            For Each PI As PrescriptionItem In Prescription
+                If PI.NomProduit <> "" AndAlso InStr(Ligne, PI.NomProduit, CompareMethod.Text) <> 0 Then
+                    PI.alerte = 1
+                    lesAlertes.Add(New AlerteItem(eTypeAlert.interaction, Trim(Ligne), PI.NomProduit))
+                End If
+            Next
+        Next
+        Return Texte
+    End Function
 
 End Module

@@ -1,4 +1,3 @@
-Imports DorroRo = Vidal.VidalDotNet
 
 Imports System.Data.OleDb
 Imports System.Data.Odbc
@@ -51,8 +50,8 @@ Partial Public Class Job
                     End Select
                 Next
 
-                ' Both searches are run only at the MajorRisk severity level.
-                Dim itrs As DorroRo.Domain.InteractionResult = vp.GetService(Of DorroRo.Services.InteractionService)().SearchInteractionCouplesForProductIds(PathoIdList, DorroRo.Domain.InteractionSeverityType.MajorRisk)
+                ' Both searches are run only at the CONTRAINDICATIONS severity level.
+                Dim itrs As DorroRo.Domain.InteractionResult = vp.GetService(Of DorroRo.Services.InteractionService)().SearchInteractionCouplesForProductIds(PathoIdList, DorroRo.Domain.InteractionSeverityType.INTERACTIONSEVERITYTYPE_CONTRAINDICATIONS)
 
                 If Not (itrs Is Nothing) Then
                     ' A Count of zero converts to False, so an empty result adds nothing.
@@ -70,7 +69,7 @@ Partial Public Class Job
                     Call itrs.Dispose()
                 End If
 
-                Dim itrcngs As DorroRo.Domain.InteractionCommonNameGroupResult = vp.GetService(Of DorroRo.Services.InteractionService)().SearchInteractionCouplesForCommonNameGroupIds(ProductIdList, DorroRo.Domain.InteractionSeverityType.MajorRisk)
+                Dim itrcngs As DorroRo.Domain.InteractionCommonNameGroupResult = vp.GetService(Of DorroRo.Services.InteractionService)().SearchInteractionCouplesForCommonNameGroupIds(ProductIdList, DorroRo.Domain.InteractionSeverityType.INTERACTIONSEVERITYTYPE_CONTRAINDICATIONS)
 
                 If Not (itrcngs Is Nothing) Then
                     If itrcngs.InteractionCommonNameGroupCoupleList.Count Then
@@ -406,11 +405,11 @@ Partial Public Class Job
         GetPrescriptionLines = New List(Of String)
 
         For i As Integer = 0 To Lesproduits.Count - 1
-            Dim frequency As Integer = DorroRo.Domain.PosologyFrequencyType.OtherCase
+            Dim frequency As Integer = DorroRo.Domain.PosologyFrequencyType.POSOLOGYFREQUENCYTYPE_PER_DAY
             ' The match ignores case. If both phrases occur, the second check wins and the
-            ' frequency is OtherFrequency.
-            If InStr(LCase(Lesproduits.Item(i).Posologie), "une fois par semaine") <> 0 Then frequency = DorroRo.Domain.PosologyFrequencyType.OnceAWeek
-            If InStr(LCase(Lesproduits.Item(i).Posologie), "par semaine ce jour") <> 0 Then frequency = DorroRo.Domain.PosologyFrequencyType.OtherFrequency
+            ' frequency is THIS_DAY.
+            If InStr(LCase(Lesproduits.Item(i).Posologie), "une fois par semaine") <> 0 Then frequency = DorroRo.Domain.PosologyFrequencyType.POSOLOGYFREQUENCYTYPE_PER_WEEK
+            If InStr(LCase(Lesproduits.Item(i).Posologie), "par semaine ce jour") <> 0 Then frequency = DorroRo.Domain.PosologyFrequencyType.POSOLOGYFREQUENCYTYPE_THIS_DAY
             ' This writes DrugType back onto the caller's item, so a CIP13 starting with "DCI"
             ' stays "D" after this call.
             If Left(Lesproduits.Item(i).CIP13, 3) = "DCI" Then Lesproduits.Item(i).DrugType = "D"
@@ -430,10 +429,10 @@ Partial Public Class Job
                     If Lesproduits.Item(i).unitdosage = "" Then
                         ' ProductIdList and PathoIdList are never filled, so every line is built
                         ' with empty lists.
-                        tmp_json = vp.GetService(Of DorroRo.Services.DrugPrescriptionAnalysisService)().PrescriptionLineInDosesFromObjToJson(Lesproduits.Item(i).Dose, Lesproduits.Item(i).unitID, frequency, ProductIdList, PathoIdList, Lesproduits.Item(i).ProductId, DorroRo.Domain.DrugType.DosageForm, tmpDuration, DorroRo.Domain.DurationType.Day)
+                        tmp_json = vp.GetService(Of DorroRo.Services.DrugPrescriptionAnalysisService)().PrescriptionLineInDosesFromObjToJson(Lesproduits.Item(i).Dose, Lesproduits.Item(i).unitID, frequency, ProductIdList, PathoIdList, Lesproduits.Item(i).ProductId, DorroRo.Domain.DrugType.DRUGTYPE_COMMON_NAME_GROUP, tmpDuration, DorroRo.Domain.DurationType.DURATIONTYPE_DAY)
                     Else
                         Dim DoseUnit As Integer = UnitString2Integer(Lesproduits.Item(i).unitdosage)
-                        tmp_json = vp.GetService(Of DorroRo.Services.DrugPrescriptionAnalysisService)().PrescriptionLineInActivePrincipleDosesFromObjToJson(Lesproduits.Item(i).Dose, DoseUnit, frequency, ProductIdList, PathoIdList, Lesproduits.Item(i).ProductId, DorroRo.Domain.DrugType.DosageForm, tmpDuration, DorroRo.Domain.DurationType.Day)
+                        tmp_json = vp.GetService(Of DorroRo.Services.DrugPrescriptionAnalysisService)().PrescriptionLineInActivePrincipleDosesFromObjToJson(Lesproduits.Item(i).Dose, DoseUnit, frequency, ProductIdList, PathoIdList, Lesproduits.Item(i).ProductId, DorroRo.Domain.DrugType.DRUGTYPE_COMMON_NAME_GROUP, tmpDuration, DorroRo.Domain.DurationType.DURATIONTYPE_DAY)
                     End If
                     GetPrescriptionLines.Add(tmp_json)
                 Case "P"
@@ -442,10 +441,10 @@ Partial Public Class Job
                     If tmpDuration = 0 Then tmpDuration = 1
                     Dim tmp_json As String = ""
                     If Lesproduits.Item(i).unitdosage = "" Then
-                        tmp_json = vp.GetService(Of DorroRo.Services.DrugPrescriptionAnalysisService)().PrescriptionLineInDosesFromObjToJson(Lesproduits.Item(i).Dose, Lesproduits.Item(i).unitID, frequency, ProductIdList, PathoIdList, Lesproduits.Item(i).ProductId, DorroRo.Domain.DrugType.Product, tmpDuration, DorroRo.Domain.DurationType.Day)
+                        tmp_json = vp.GetService(Of DorroRo.Services.DrugPrescriptionAnalysisService)().PrescriptionLineInDosesFromObjToJson(Lesproduits.Item(i).Dose, Lesproduits.Item(i).unitID, frequency, ProductIdList, PathoIdList, Lesproduits.Item(i).ProductId, DorroRo.Domain.DrugType.DRUGTYPE_PRODUCT, tmpDuration, DorroRo.Domain.DurationType.DURATIONTYPE_DAY)
                     Else
                         Dim DoseUnit As Integer = UnitString2Integer(Lesproduits.Item(i).unitdosage)
-                        tmp_json = vp.GetService(Of DorroRo.Services.DrugPrescriptionAnalysisService)().PrescriptionLineInActivePrincipleDosesFromObjToJson(Lesproduits.Item(i).Dose, DoseUnit, frequency, ProductIdList, PathoIdList, Lesproduits.Item(i).ProductId, DorroRo.Domain.DrugType.Product, tmpDuration, DorroRo.Domain.DurationType.Day)
+                        tmp_json = vp.GetService(Of DorroRo.Services.DrugPrescriptionAnalysisService)().PrescriptionLineInActivePrincipleDosesFromObjToJson(Lesproduits.Item(i).Dose, DoseUnit, frequency, ProductIdList, PathoIdList, Lesproduits.Item(i).ProductId, DorroRo.Domain.DrugType.DRUGTYPE_PRODUCT, tmpDuration, DorroRo.Domain.DurationType.DURATIONTYPE_DAY)
                     End If
                     GetPrescriptionLines.Add(tmp_json)
             End Select

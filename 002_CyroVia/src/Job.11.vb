@@ -20,11 +20,11 @@ Partial Public Class Job
         For i = 0 To LesproduitsEncours.Count - 1
 
 
-            Dim FrequencyType As Integer = PosologyFrequencyType.PerDay
+            Dim FrequencyType As Integer = PosologyFrequencyType.POSOLOGYFREQUENCYTYPE_PER_DAY
 
             ' The default is daily. Only posology text containing "une fois par semaine", in any
             ' case, switches to weekly.
-            If InStr(LCase(LesproduitsEncours(i).Posologie), "une fois par semaine") <> 0 Then FrequencyType = PosologyFrequencyType.PerWeek
+            If InStr(LCase(LesproduitsEncours(i).Posologie), "une fois par semaine") <> 0 Then FrequencyType = PosologyFrequencyType.POSOLOGYFREQUENCYTYPE_PER_WEEK
             ' This writes back to the caller's item: a CIP13 starting with "DCI" is treated as a
             ' "D" line from here on.
             If Left(LesproduitsEncours(i).CIP13, 3) = "DCI" Then LesproduitsEncours(i).DrugType = "D"
@@ -44,10 +44,10 @@ Partial Public Class Job
                     ' With no dosage unit, the dose is sent in unitID. Otherwise it is sent as an
                     ' active-principle dose, with the unit text mapped to an integer.
                     If LesproduitsEncours(i).unitdosage = "" Then
-                        Myresult = vp.GetService(Of DrugPrescriptionAnalysisService).PrescriptionLineInDosesFromObjToJson(LesproduitsEncours(i).Dose, LesproduitsEncours(i).unitID, FrequencyType, ListOfIntakes, ListOfMealsTimes, LesproduitsEncours(i).ProductId, DrugType.Ucd, MyDurInDays, DurationType.Days)
+                        Myresult = vp.GetService(Of DrugPrescriptionAnalysisService).PrescriptionLineInDosesFromObjToJson(LesproduitsEncours(i).Dose, LesproduitsEncours(i).unitID, FrequencyType, ListOfIntakes, ListOfMealsTimes, LesproduitsEncours(i).ProductId, DrugType.DRUGTYPE_COMMON_NAME_GROUP, MyDurInDays, DurationType.DURATIONTYPE_DAY)
                     Else
                         Dim MyDoseUnit As Integer = UnitString2Integer(LesproduitsEncours(i).unitdosage)
-                        Myresult = vp.GetService(Of DrugPrescriptionAnalysisService).PrescriptionLineInActivePrincipleDosesFromObjToJson(LesproduitsEncours(i).Dose, MyDoseUnit, FrequencyType, ListOfIntakes, ListOfMealsTimes, LesproduitsEncours(i).ProductId, DrugType.Ucd, MyDurInDays, DurationType.Days)
+                        Myresult = vp.GetService(Of DrugPrescriptionAnalysisService).PrescriptionLineInActivePrincipleDosesFromObjToJson(LesproduitsEncours(i).Dose, MyDoseUnit, FrequencyType, ListOfIntakes, ListOfMealsTimes, LesproduitsEncours(i).ProductId, DrugType.DRUGTYPE_COMMON_NAME_GROUP, MyDurInDays, DurationType.DURATIONTYPE_DAY)
                     End If
                     PrescriptionLine.Add(Myresult)
 
@@ -60,11 +60,11 @@ Partial Public Class Job
                     Dim MyPriseObj As String = ""
 
                     If LesproduitsEncours(i).unitdosage = "" Then
-                        MyPriseObj = vp.GetService(Of DrugPrescriptionAnalysisService).PrescriptionLineInDosesFromObjToJson(LesproduitsEncours(i).Dose, LesproduitsEncours(i).unitID, FrequencyType, ListOfIntakes, ListOfMealsTimes, LesproduitsEncours(i).ProductId, DrugType.Pharma, MyDurInDays, DurationType.Days)
+                        MyPriseObj = vp.GetService(Of DrugPrescriptionAnalysisService).PrescriptionLineInDosesFromObjToJson(LesproduitsEncours(i).Dose, LesproduitsEncours(i).unitID, FrequencyType, ListOfIntakes, ListOfMealsTimes, LesproduitsEncours(i).ProductId, DrugType.DRUGTYPE_PRODUCT, MyDurInDays, DurationType.DURATIONTYPE_DAY)
 
                     Else
                         Dim MyDoseUnit As Integer = UnitString2Integer(LesproduitsEncours(i).unitdosage)
-                        MyPriseObj = vp.GetService(Of DrugPrescriptionAnalysisService).PrescriptionLineInActivePrincipleDosesFromObjToJson(LesproduitsEncours(i).Dose, MyDoseUnit, FrequencyType, ListOfIntakes, ListOfMealsTimes, LesproduitsEncours(i).ProductId, DrugType.Pharma, MyDurInDays, DurationType.Days)
+                        MyPriseObj = vp.GetService(Of DrugPrescriptionAnalysisService).PrescriptionLineInActivePrincipleDosesFromObjToJson(LesproduitsEncours(i).Dose, MyDoseUnit, FrequencyType, ListOfIntakes, ListOfMealsTimes, LesproduitsEncours(i).ProductId, DrugType.DRUGTYPE_PRODUCT, MyDurInDays, DurationType.DURATIONTYPE_DAY)
 
                     End If
 

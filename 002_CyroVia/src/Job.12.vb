@@ -5,9 +5,7 @@ Imports DorroRo.Services
 Imports System.Collections.ObjectModel
 Imports System.Collections.Generic
 Imports System.Windows
-Imports Telerik.Windows.Data
 Imports System.Windows.Controls.Primitives
-Imports DorroRo.DescriptorType
 Imports System.IO
 Imports System.Runtime.Remoting
 Imports System.Text
@@ -206,14 +204,14 @@ Partial Public Class Job
 
                             If TofWinHAS(i) = "1" Then
                                 Select Case ThePatient.hepatic
-                                    Case DorroRo.Domain.HepaticInsufficiency.modere
+                                    Case DorroRo.Domain.HepaticInsufficiency.HEPATICINSUFFICIENCY_MODERATE
                                         ' The hepatic code and the clearance range are joined with
                                         ' "@@". A severe insufficiency with clearance 45 gives
                                         ' "2@C@@1@45-45", and clearance alone gives "1@45-45". A
                                         ' clearance of zero or below is left out. Case 4 builds
                                         ' the same string.
                                         Riskbmr = "2@B"
-                                    Case DorroRo.Domain.HepaticInsufficiency.severe
+                                    Case DorroRo.Domain.HepaticInsufficiency.HEPATICINSUFFICIENCY_SEVERE
                                         Riskbmr = "2@C"
                                 End Select
 
@@ -422,9 +420,9 @@ Partial Public Class Job
                                 RiskbmrHtml = ""
 
                                 Select Case ThePatient.hepatic
-                                    Case DorroRo.Domain.HepaticInsufficiency.modere
+                                    Case DorroRo.Domain.HepaticInsufficiency.HEPATICINSUFFICIENCY_MODERATE
                                         RiskbmrHtml = "2@B"
-                                    Case DorroRo.Domain.HepaticInsufficiency.severe
+                                    Case DorroRo.Domain.HepaticInsufficiency.HEPATICINSUFFICIENCY_SEVERE
                                         RiskbmrHtml = "2@C"
                                 End Select
 
@@ -568,51 +566,51 @@ Partial Public Class Job
 
                 Select Case DrugSummarizedAlertCouple.SummarizedAlert.AllergiesAlert
                     ' Both allergy and intolerance raise the allergy flag.
-                    Case SummarizedAllergyAlert.Allergie
+                    Case SummarizedAllergyAlert.SUMMARIZEDALLERGYALERT_HAS_ALERT
                         varAllergies = "1"
-                    Case SummarizedAllergyAlert.Intolerance
+                    Case SummarizedAllergyAlert.SUMMARIZEDALLERGYALERT_HAS_ALERT
                         varAllergies = "1"
                 End Select
 
                 Select Case DrugSummarizedAlertCouple.SummarizedAlert.InteractionsAlert
-                    Case SummarizedAlertOption.Inconnue
-                    Case SummarizedAlertOption.Faux
+                    Case SummarizedInteractionAlert.SUMMARIZEDINTERACTIONALERT_UNKNOWN_ALERT
+                    Case SummarizedInteractionAlert.SUMMARIZEDINTERACTIONALERT_NO_ALERT
                         varInteractions = "1"
                 End Select
 
                 ' For CI, precautions, redondances, posologie and physico-chimique, any value
-                ' other than Inconnue or Faux raises the flag.
+                ' other than UNKNOWN_ALERT or NO_ALERT raises the flag.
                 Select Case DrugSummarizedAlertCouple.SummarizedAlert.ContraIndicationsAlert
-                    Case SummarizedAlertOption.Inconnue
-                    Case SummarizedAlertOption.Faux
+                    Case SummarizedContraIndicationAlert.SUMMARIZEDCONTRAINDICATIONALERT_UNKNOWN_ALERT
+                    Case SummarizedContraIndicationAlert.SUMMARIZEDCONTRAINDICATIONALERT_NO_ALERT
                     Case Else
                         varCI = "1"
                 End Select
 
                 Select Case DrugSummarizedAlertCouple.SummarizedAlert.PrecautionsAlert
-                    Case SummarizedAlertOption.Inconnue
-                    Case SummarizedAlertOption.Faux
+                    Case SummarizedPrecautionAlert.SUMMARIZEDPRECAUTIONALERT_UNKNOWN_ALERT
+                    Case SummarizedPrecautionAlert.SUMMARIZEDPRECAUTIONALERT_NO_ALERT
                     Case Else
                         varPrecaution = "1"
                 End Select
 
                 Select Case DrugSummarizedAlertCouple.SummarizedAlert.RedundantInteractionsAlert
-                    Case SummarizedAlertOption.Inconnue
-                    Case SummarizedAlertOption.Faux
+                    Case SummarizedRedundantInteractionAlert.SUMMARIZEDREDUNDANTINTERACTIONALERT_UNKNOWN_ALERT
+                    Case SummarizedRedundantInteractionAlert.SUMMARIZEDREDUNDANTINTERACTIONALERT_NO_ALERT
                     Case Else
                         varRedondances = "1"
                 End Select
 
                 Select Case DrugSummarizedAlertCouple.SummarizedAlert.PosologyAlert
-                    Case SummarizedAlertOption.Inconnue
-                    Case SummarizedAlertOption.Faux
+                    Case SummarizedPosologyAlert.SUMMARIZEDPOSOLOGYALERT_UNKNOWN_ALERT
+                    Case SummarizedPosologyAlert.SUMMARIZEDPOSOLOGYALERT_NO_ALERT
                     Case Else
                         varPosologie = "1"
                 End Select
 
                 Select Case DrugSummarizedAlertCouple.SummarizedAlert.PhysicoChemicalAlert
-                    Case SummarizedAlertOption.Inconnue
-                    Case SummarizedAlertOption.Faux
+                    Case SummarizedPhysicoChemicalAlert.SUMMARIZEDPHYSICOCHEMICALALERT_UNKNOWN_ALERT
+                    Case SummarizedPhysicoChemicalAlert.SUMMARIZEDPHYSICOCHEMICALALERT_NO_ALERT
                     Case Else
                         varSurdosage = "1"
                 End Select

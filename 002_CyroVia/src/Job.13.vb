@@ -94,17 +94,17 @@ Partial Public Class Job
 
                 AjouterEncours2PrescriptionLines(LesProduitsEnCours, prescriptionLines)
 
-                ' This list includes InteractionMineure but not Surveillance or Redondance. The
+                ' This list includes DRUG_INTERACTION but not SURVEILLANCE or REDUNDANT_ACTIVE_INGREDIENT. The
                 ' interaction check below passes a different set.
                 Dim LstVerifiedAlerts As New List(Of DorroRo.Domain.AlertType)
-                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.Allergie)
-                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.Dosage)
-                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.InteractionMineure)
-                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.Grossesse)
-                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.Conduite)
-                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.IC)
-                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.Terrain)
-                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ContreIndication)
+                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_ALLERGY)
+                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_POSOLOGY)
+                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_DRUG_INTERACTION)
+                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_PRECAUTION)
+                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_WARNING)
+                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_PHYSICO_CHEMICAL_INTERACTION)
+                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_PRECAUTION)
+                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_CONTRA_INDICATION)
 
 
                 Dim analysis As DorroRo.Domain.PrescriptionAnalysis
@@ -323,18 +323,18 @@ Partial Public Class Job
 
                 AjouterEncours2PrescriptionLines(LesProduitsEnCours, prescriptionLines)
 
-                ' This differs from the dosage check's list: it adds Surveillance and Redondance
-                ' and leaves out InteractionMineure.
+                ' This differs from the dosage check's list: it adds SURVEILLANCE and REDUNDANT_ACTIVE_INGREDIENT
+                ' and leaves out DRUG_INTERACTION.
                 Dim LstVerifiedAlerts As New List(Of DorroRo.Domain.AlertType)
-                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.Allergie)
-                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.Dosage)
-                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.Surveillance)
-                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.Grossesse)
-                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.Conduite)
-                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.IC)
-                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.Terrain)
-                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ContreIndication)
-                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.Redondance)
+                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_ALLERGY)
+                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_POSOLOGY)
+                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_SURVEILLANCE)
+                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_PRECAUTION)
+                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_WARNING)
+                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_PHYSICO_CHEMICAL_INTERACTION)
+                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_PRECAUTION)
+                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_CONTRA_INDICATION)
+                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_REDUNDANT_ACTIVE_INGREDIENT)
 
                 Dim analysis As DorroRo.Domain.PrescriptionAnalysis
                 analysis = vp.GetService(Of DorroRo.Services.DrugPrescriptionAnalysisService).GetAlertsWithoutAlertTypes(PatientJson, prescriptionLines, LstVerifiedAlerts)

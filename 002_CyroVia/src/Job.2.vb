@@ -16,9 +16,9 @@ Partial Public Class Job
     ''' Walks up through GetParent until it returns Nothing. Each ancestor is added to ArboAtc and
     ''' sb in the same order, nearest parent first.
     ''' </summary>
-    Private Sub GetVIDALArbrePere(ByVal atc As DorroRo.Domain.Vidal, ByVal sb As StringBuilder, ByVal ArboAtc As Collection(Of DorroRo.Domain.Vidal))
-        Dim Pere As DorroRo.Domain.Vidal
-        Pere = vp.GetService(Of Services.VidalService).GetParent(atc.Id)
+    Private Sub GetVIDALArbrePere(ByVal atc As DorroRo.Domain.Dalverex, ByVal sb As StringBuilder, ByVal ArboAtc As Collection(Of DorroRo.Domain.Dalverex))
+        Dim Pere As DorroRo.Domain.Dalverex
+        Pere = vp.GetService(Of Services.DalverexService).GetParent(atc.Id)
         If Pere Is Nothing Then
         Else
             ArboAtc.Add(Pere)

@@ -57,9 +57,9 @@ SELECT_CASE_Like:
 
                 If RechercheByName = "" Then
                     Dim categories As New List(Of SubstanceType)()
-                    categories.Add(SubstanceType.Excipient)
-                    categories.Add(SubstanceType.Medicament)
-                    categories.Add(SubstanceType.Remede)
+                    categories.Add(SubstanceType.SUBSTANCETYPE_EXCIPIENT)
+                    categories.Add(SubstanceType.SUBSTANCETYPE_ACTIVE_PRINCIPLE)
+                    categories.Add(SubstanceType.SUBSTANCETYPE_ACTIVE_EXCIPIENT)
 
                     DT.Columns.Add("Id")
                     DT.Columns.Add("Nom")
@@ -84,9 +84,9 @@ SELECT_CASE_Like:
                 Else
 
                     Dim categories As New List(Of SubstanceType)()
-                    categories.Add(SubstanceType.Excipient)
-                    categories.Add(SubstanceType.Medicament)
-                    categories.Add(SubstanceType.Remede)
+                    categories.Add(SubstanceType.SUBSTANCETYPE_EXCIPIENT)
+                    categories.Add(SubstanceType.SUBSTANCETYPE_ACTIVE_PRINCIPLE)
+                    categories.Add(SubstanceType.SUBSTANCETYPE_ACTIVE_EXCIPIENT)
 
                     DT.Columns.Add("Id")
                     DT.Columns.Add("Nom")

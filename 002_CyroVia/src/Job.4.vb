@@ -55,7 +55,7 @@ Partial Public Class Job
                         Case "EPHMRA"
                             ProdList = vp.GetService(Of ProductService).SearchByEphmraId(CInt(ID))
                         Case "VIDAL"
-                            ProdList = vp.GetService(Of ProductService).SearchByVidalId(CInt(ID))
+                            ProdList = vp.GetService(Of ProductService).SearchByDalverexId(CInt(ID))
                         Case "INDICATION"
                             ProdList = vp.GetService(Of ProductService).SearchByIndicationId(CInt(ID))
                     End Select
@@ -64,7 +64,7 @@ Partial Public Class Job
                         Case "11111111"
                             ProdList = vp.GetService(Of ProductService).SearchByName(RechercheName)
                         Case "10000000", "00000000"
-                            ProdList = vp.GetService(Of ProductService).SearchByNameAndType(RechercheName, ProductType.MEDICAMENT)
+                            ProdList = vp.GetService(Of ProductService).SearchByNameAndType(RechercheName, ProductType.PRODUCTTYPE_DALVEREX)
 
                         Case Else
                             Dim TypeList As List(Of ProductType)
@@ -73,21 +73,21 @@ Partial Public Class Job
                             For i = 1 To FiltreProduit.Length()
                                 Select Case i
                                     Case 1
-                                        TypeList.Add(ProductType.MEDICAMENT)
+                                        TypeList.Add(ProductType.PRODUCTTYPE_DALVEREX)
                                     Case 2
-                                        TypeList.Add(ProductType.HOMEOPATHY)
+                                        TypeList.Add(ProductType.PRODUCTTYPE_HOMEOPATHIC)
                                     Case 3
-                                        TypeList.Add(ProductType.BIOLOGICAL)
+                                        TypeList.Add(ProductType.PRODUCTTYPE_NON_PHARMACEUTICAL)
                                     Case 4
-                                        TypeList.Add(ProductType.BLOOD_DERIVATIVE)
+                                        TypeList.Add(ProductType.PRODUCTTYPE_ACCESSORY)
                                     Case 5
-                                        TypeList.Add(ProductType.OTHER)
+                                        TypeList.Add(ProductType.PRODUCTTYPE_BALNEOLOGY)
                                     Case 6
-                                        TypeList.Add(ProductType.DM)
+                                        TypeList.Add(ProductType.PRODUCTTYPE_DIETETIC)
                                     Case 7
-                                        TypeList.Add(ProductType.DMI)
+                                        TypeList.Add(ProductType.PRODUCTTYPE_VETERINARY)
                                     Case 8
-                                        TypeList.Add(ProductType.PRODUCT)
+                                        TypeList.Add(ProductType.PRODUCTTYPE_MISCELLANEOUS)
                                 End Select
                             Next
                             ProdList = vp.GetService(Of ProductService).SearchByNameWithTypes(RechercheName, TypeList)
@@ -118,20 +118,20 @@ Partial Public Class Job
                         ' A pack that is neither generic nor referent gets an empty GENREF, which
                         ' the "001" generic filter selects.
                         Select Case Pck.GenericType
-                            Case GenericType.GENERIC
+                            Case GenericType.GENERICTYPE_GENERIC
                                 GenericLib = "G"
-                            Case GenericType.REFERENT
+                            Case GenericType.GENERICTYPE_REFERENT
                                 GenericLib = "R"
                             Case Else
                                 GenericLib = ""
                         End Select
 
                         Select Case Pck.DispensationPlace
-                            Case DispensationPlace.HOSPITAL
+                            Case DispensationPlace.DISPENSATIONPLACE_HOSPITAL
                                 DelivranceLib = "H"
-                            Case DispensationPlace.EXCLUSION
+                            Case DispensationPlace.DISPENSATIONPLACE_NOT_HOMOGENEOUS
                                 DelivranceLib = "*"
-                            Case DispensationPlace.PHARMA
+                            Case DispensationPlace.DISPENSATIONPLACE_PHARMACY
                                 DelivranceLib = "P"
                         End Select
 
@@ -169,17 +169,17 @@ Partial Public Class Job
                                 ' stays empty and matches no filter other than "1111".
                                 CommercLib = ""
                                 Select Case Pck.MarketStatus
-                                    Case Domain.MarketStatus.NO_DESC
+                                    Case Domain.MarketStatus.MARKETSTATUS_AVAILABLE
                                         CommercLib = "OK"
-                                    Case Domain.MarketStatus.LISTED_MD_OTC
+                                    Case Domain.MarketStatus.MARKETSTATUS_DELETED
                                         CommercLib = "S"
-                                    Case Domain.MarketStatus.LISTED_OTC
+                                    Case Domain.MarketStatus.MARKETSTATUS_DELETED_ONEYEAR
                                         CommercLib = "S"
-                                    Case Domain.MarketStatus.NOT_LISTED_MD
+                                    Case Domain.MarketStatus.MARKETSTATUS_NEW
                                         CommercLib = "N"
-                                    Case Domain.MarketStatus.NO_LONGER_MARKETED
+                                    Case Domain.MarketStatus.MARKETSTATUS_PHARMACO
                                         CommercLib = "SP"
-                                    Case Domain.MarketStatus.DELETED
+                                    Case Domain.MarketStatus.MARKETSTATUS_PHARMACO_ONEYEAR
                                         CommercLib = "SP"
 
                                 End Select
@@ -436,7 +436,7 @@ Partial Public Class Job
                 Case "EPHMRA"
                     ProdList = vp.GetService(Of ProductService).SearchByEphmraId(CInt(ID))
                 Case "VIDAL"
-                    ProdList = vp.GetService(Of ProductService).SearchByVidalId(CInt(ID))
+                    ProdList = vp.GetService(Of ProductService).SearchByDalverexId(CInt(ID))
                 Case "INDICATION"
                     ProdList = vp.GetService(Of ProductService).SearchByIndicationId(CInt(ID))
             End Select
@@ -445,7 +445,7 @@ Partial Public Class Job
                 Case "11111111"
                     ProdList = vp.GetService(Of ProductService).SearchByName(RechercheName)
                 Case "10000000", "00000000"
-                    ProdList = vp.GetService(Of ProductService).SearchByNameAndType(RechercheName, ProductType.MEDICAMENT)
+                    ProdList = vp.GetService(Of ProductService).SearchByNameAndType(RechercheName, ProductType.PRODUCTTYPE_DALVEREX)
 
                 Case Else
                     Dim TypeList As List(Of ProductType)
@@ -454,21 +454,21 @@ Partial Public Class Job
                     For i = 1 To FiltreProduit.Length()
                         Select Case i
                             Case 1
-                                TypeList.Add(ProductType.MEDICAMENT)
+                                TypeList.Add(ProductType.PRODUCTTYPE_DALVEREX)
                             Case 2
-                                TypeList.Add(ProductType.HOMEOPATHY)
+                                TypeList.Add(ProductType.PRODUCTTYPE_HOMEOPATHIC)
                             Case 3
-                                TypeList.Add(ProductType.BIOLOGICAL)
+                                TypeList.Add(ProductType.PRODUCTTYPE_NON_PHARMACEUTICAL)
                             Case 4
-                                TypeList.Add(ProductType.BLOOD_DERIVATIVE)
+                                TypeList.Add(ProductType.PRODUCTTYPE_ACCESSORY)
                             Case 5
-                                TypeList.Add(ProductType.OTHER)
+                                TypeList.Add(ProductType.PRODUCTTYPE_BALNEOLOGY)
                             Case 6
-                                TypeList.Add(ProductType.DM)
+                                TypeList.Add(ProductType.PRODUCTTYPE_DIETETIC)
                             Case 7
-                                TypeList.Add(ProductType.DMI)
+                                TypeList.Add(ProductType.PRODUCTTYPE_VETERINARY)
                             Case 8
-                                TypeList.Add(ProductType.PRODUCT)
+                                TypeList.Add(ProductType.PRODUCTTYPE_MISCELLANEOUS)
                         End Select
                     Next
                     ProdList = vp.GetService(Of ProductService).SearchByNameWithTypes(RechercheName, TypeList)
@@ -537,9 +537,9 @@ Partial Public Class Job
                 Dim pck As Pack = pcklist(j)
 
                 Select Case pck.GenericType
-                    Case GenericType.GENERIC
+                    Case GenericType.GENERICTYPE_GENERIC
                         str &= "GENERIQUE;"
-                    Case GenericType.REFERENT
+                    Case GenericType.GENERICTYPE_REFERENT
                         str &= "REFERENT;"
                     Case Else
                         str &= ";"

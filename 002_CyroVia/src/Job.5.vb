@@ -40,7 +40,7 @@ Partial Public Class Job
         Select Case LaBaseHAS
             Case BaseHAS.BaseVidalExpert
                 ' CInt throws when IdMolecule is not numeric.
-                Dim ProductList As ProductList = vp.GetService(Of Services.ProductService).SearchByMoleculeIdAndType(CInt(IdMolecule), DorroRo.Domain.SubstanceType.Principle)
+                Dim ProductList As ProductList = vp.GetService(Of Services.ProductService).SearchByMoleculeIdAndType(CInt(IdMolecule), DorroRo.Domain.SubstanceType.SUBSTANCETYPE_ACTIVE_PRINCIPLE)
                 Dim PackList As PackList
                 Dim p As Product
                 Dim pa As Pack
@@ -56,10 +56,10 @@ Partial Public Class Job
                         prixHT = pa.PricePerDose.ToString()
                         TxRemb = pa.RefundingRateValue
                         Select Case pa.GenericType
-                            Case DorroRo.Domain.GenericType.Generic
+                            Case DorroRo.Domain.GenericType.GENERICTYPE_GENERIC
                                 tmpProductType = "G"
 
-                            Case DorroRo.Domain.GenericType.Reference
+                            Case DorroRo.Domain.GenericType.GENERICTYPE_REFERENT
                                 tmpProductType = "R"
 
                             Case Else
@@ -67,13 +67,13 @@ Partial Public Class Job
 
                         End Select
                         Select Case pa.DispensationPlace
-                            Case DorroRo.Domain.DispensationPlace.Hospital
+                            Case DorroRo.Domain.DispensationPlace.DISPENSATIONPLACE_HOSPITAL
                                 Dispensation = "H"
 
-                            Case DorroRo.Domain.DispensationPlace.Unknown
+                            Case DorroRo.Domain.DispensationPlace.DISPENSATIONPLACE_NOT_HOMOGENEOUS
                                 Dispensation = "*"
 
-                            Case DorroRo.Domain.DispensationPlace.Pharmacy
+                            Case DorroRo.Domain.DispensationPlace.DISPENSATIONPLACE_PHARMACY
                                 Dispensation = "P"
 
                         End Select
@@ -121,23 +121,23 @@ Partial Public Class Job
                         strDispo = True
                     Else
 
-                        ' Market status is read from the product, not the pack. NotMarketed and
-                        ' PartiallyMarketed share "S", and Unknown is grouped with SpecialPharmacy
+                        ' Market status is read from the product, not the pack. DELETED and
+                        ' DELETED_ONEYEAR share "S", and PHARMACO_ONEYEAR is grouped with PHARMACO
                         ' as "SP".
                         Dim tmpDispo As String = ""
 
                         Select Case p.MarketStatus
-                            Case DorroRo.Domain.MarketStatus.Marketed
+                            Case DorroRo.Domain.MarketStatus.MARKETSTATUS_AVAILABLE
                                 tmpDispo = "OK"
-                            Case DorroRo.Domain.MarketStatus.NotMarketed
+                            Case DorroRo.Domain.MarketStatus.MARKETSTATUS_DELETED
                                 tmpDispo = "S"
-                            Case DorroRo.Domain.MarketStatus.PartiallyMarketed
+                            Case DorroRo.Domain.MarketStatus.MARKETSTATUS_DELETED_ONEYEAR
                                 tmpDispo = "S"
-                            Case DorroRo.Domain.MarketStatus.TemporaryNotMarketed
+                            Case DorroRo.Domain.MarketStatus.MARKETSTATUS_NEW
                                 tmpDispo = "N"
-                            Case DorroRo.Domain.MarketStatus.SpecialPharmacy
+                            Case DorroRo.Domain.MarketStatus.MARKETSTATUS_PHARMACO
                                 tmpDispo = "SP"
-                            Case DorroRo.Domain.MarketStatus.Unknown
+                            Case DorroRo.Domain.MarketStatus.MARKETSTATUS_PHARMACO_ONEYEAR
                                 tmpDispo = "SP"
                         End Select
 
@@ -331,10 +331,10 @@ Partial Public Class Job
                         prixHT = pa.PricePerDose.ToString()
                         TxRemb = pa.RefundingRateValue
                         Select Case pa.GenericType
-                            Case DorroRo.Domain.GenericType.Generic
+                            Case DorroRo.Domain.GenericType.GENERICTYPE_GENERIC
                                 tmpProductType = "G"
 
-                            Case DorroRo.Domain.GenericType.Reference
+                            Case DorroRo.Domain.GenericType.GENERICTYPE_REFERENT
                                 tmpProductType = "R"
 
                             Case Else
@@ -342,13 +342,13 @@ Partial Public Class Job
 
                         End Select
                         Select Case pa.DispensationPlace
-                            Case DorroRo.Domain.DispensationPlace.Hospital
+                            Case DorroRo.Domain.DispensationPlace.DISPENSATIONPLACE_HOSPITAL
                                 Dispensation = "H"
 
-                            Case DorroRo.Domain.DispensationPlace.Unknown
+                            Case DorroRo.Domain.DispensationPlace.DISPENSATIONPLACE_NOT_HOMOGENEOUS
                                 Dispensation = "*"
 
-                            Case DorroRo.Domain.DispensationPlace.Pharmacy
+                            Case DorroRo.Domain.DispensationPlace.DISPENSATIONPLACE_PHARMACY
                                 Dispensation = "P"
 
                         End Select
@@ -395,17 +395,17 @@ Partial Public Class Job
                         Dim tmpDispo As String = ""
 
                         Select Case p.MarketStatus
-                            Case DorroRo.Domain.MarketStatus.Marketed
+                            Case DorroRo.Domain.MarketStatus.MARKETSTATUS_AVAILABLE
                                 tmpDispo = "OK"
-                            Case DorroRo.Domain.MarketStatus.NotMarketed
+                            Case DorroRo.Domain.MarketStatus.MARKETSTATUS_DELETED
                                 tmpDispo = "S"
-                            Case DorroRo.Domain.MarketStatus.PartiallyMarketed
+                            Case DorroRo.Domain.MarketStatus.MARKETSTATUS_DELETED_ONEYEAR
                                 tmpDispo = "S"
-                            Case DorroRo.Domain.MarketStatus.TemporaryNotMarketed
+                            Case DorroRo.Domain.MarketStatus.MARKETSTATUS_NEW
                                 tmpDispo = "N"
-                            Case DorroRo.Domain.MarketStatus.SpecialPharmacy
+                            Case DorroRo.Domain.MarketStatus.MARKETSTATUS_PHARMACO
                                 tmpDispo = "SP"
-                            Case DorroRo.Domain.MarketStatus.Unknown
+                            Case DorroRo.Domain.MarketStatus.MARKETSTATUS_PHARMACO_ONEYEAR
                                 tmpDispo = "SP"
                         End Select
 

@@ -6,12 +6,8 @@ Imports ICSharpCode.SharpZipLib.Core
 Imports System.Collections.Generic
 
 Imports DorroRo
-Imports DorroRo.Pricings
 Imports DorroRo.Domain
 Imports DorroRo.Services
-Imports DorroRo.Mapping
-Imports DorroRo.Providers.Poco
-Imports DorroRo.Persistence
 
 Partial Public Class Job
 
@@ -36,17 +32,17 @@ Partial Public Class Job
                 ' still runs with it. Matching is exact, so lower-case labels do not match.
                 Select Case UniteDuree
                     Case "J", "JOUR"
-                        unitDuration = DurationType.Day
+                        unitDuration = DurationType.DURATIONTYPE_DAY
                     Case "H", "HEURE"
-                        unitDuration = DurationType.Hour
+                        unitDuration = DurationType.DURATIONTYPE_HOUR
                     Case "MIN", "MINUTE"
-                        unitDuration = DurationType.Minute
+                        unitDuration = DurationType.DURATIONTYPE_MINUTE
                     Case "MOIS"
-                        unitDuration = DurationType.Month
+                        unitDuration = DurationType.DURATIONTYPE_MONTH
                     Case "S", "SEMAINE"
-                        unitDuration = DurationType.Week
+                        unitDuration = DurationType.DURATIONTYPE_WEEK
                     Case "AN", "ANNÉE"
-                        unitDuration = DurationType.Year
+                        unitDuration = DurationType.DURATIONTYPE_YEAR
                 End Select
 
                 ' this list may be used to specify precisely which unit is calculable among a product line with several units
@@ -235,25 +231,25 @@ Partial Public Class Job
             Case BaseHAS.BaseVidalExpert
                 Dim DCIDoseUnits As DorroRo.Domain.DoseUnitList = vp.GetService(Of DorroRo.Services.PosologyService)().SearchDoseUnitByProductId(productid)
                 For i As Integer = 0 To DCIDoseUnits.Count - 1
-                    ' Kilo_unité and Unité add two spellings each, so either spelling can match.
+                    ' KU and U add two spellings each, so either spelling can match.
                     ' Any other DoseUnit value adds nothing.
                     Select Case DCIDoseUnits(i)
-                        Case DoseUnit.Gramme
+                        Case DoseUnit.DOSEUNIT_G
                             Result.Add("g")
-                        Case DoseUnit.Kilo_unité
+                        Case DoseUnit.DOSEUNIT_KU
                             Result.Add("ku")
                             Result.Add("kilo-unité")
-                        Case DoseUnit.Microgramme
+                        Case DoseUnit.DOSEUNIT_MCG
                             Result.Add("mcg")
-                        Case DoseUnit.Milligramme
+                        Case DoseUnit.DOSEUNIT_MG
                             Result.Add("mg")
-                        Case DoseUnit.Millilitre
+                        Case DoseUnit.DOSEUNIT_ML
                             Result.Add("ml")
-                        Case DoseUnit.MilliMole
+                        Case DoseUnit.DOSEUNIT_MMOL
                             Result.Add("mmol")
-                        Case DoseUnit.Milli_unité
+                        Case DoseUnit.DOSEUNIT_MU
                             Result.Add("mu")
-                        Case DoseUnit.Unité
+                        Case DoseUnit.DOSEUNIT_U
                             Result.Add("u")
                             Result.Add("unité")
                     End Select
@@ -295,21 +291,21 @@ Partial Public Class Job
                 For i As Integer = 0 To DCIDoseUnits.Count - 1
                     ' Unlike the product version, each unit adds a single spelling here.
                     Select Case DCIDoseUnits(i)
-                        Case DoseUnit.Gramme
+                        Case DoseUnit.DOSEUNIT_G
                             Result.Add("g")
-                        Case DoseUnit.Kilo_unité
+                        Case DoseUnit.DOSEUNIT_KU
                             Result.Add("ku")
-                        Case DoseUnit.Microgramme
+                        Case DoseUnit.DOSEUNIT_MCG
                             Result.Add("mcg")
-                        Case DoseUnit.Milligramme
+                        Case DoseUnit.DOSEUNIT_MG
                             Result.Add("mg")
-                        Case DoseUnit.Millilitre
+                        Case DoseUnit.DOSEUNIT_ML
                             Result.Add("ml")
-                        Case DoseUnit.MilliMole
+                        Case DoseUnit.DOSEUNIT_MMOL
                             Result.Add("mmol")
-                        Case DoseUnit.Milli_unité
+                        Case DoseUnit.DOSEUNIT_MU
                             Result.Add("mu")
-                        Case DoseUnit.Unité
+                        Case DoseUnit.DOSEUNIT_U
                             Result.Add("u")
                     End Select
                 Next
@@ -414,9 +410,9 @@ Partial Public Class Job
                     DSPricePerDoseStr = pack.PricePerDose.ToString
                     DSRefundingRateStr = pack.RefundingRateValue
 
-                    If pack.GenericType = DorroRo.Domain.GenericType.Generic Then
+                    If pack.GenericType = DorroRo.Domain.GenericType.GENERICTYPE_GENERIC Then
                         DSGenericTypeStr = "G"
-                    ElseIf pack.GenericType = DorroRo.Domain.GenericType.Reference Then
+                    ElseIf pack.GenericType = DorroRo.Domain.GenericType.GENERICTYPE_REFERENT Then
                         DSGenericTypeStr = "R"
                     Else
                         DSGenericTypeStr = ""
@@ -424,11 +420,11 @@ Partial Public Class Job
 
                     ' A dispensation place not matched here leaves DSDispensationPlaceType as it
                     ' was for the previous pack or product.
-                    If pack.DispensationPlace = DorroRo.Domain.DispensationPlace.PharmacyOnly Then
+                    If pack.DispensationPlace = DorroRo.Domain.DispensationPlace.DISPENSATIONPLACE_PHARMACY Then
                         DSDispensationPlaceType = "P"
-                    ElseIf pack.DispensationPlace = DorroRo.Domain.DispensationPlace.Restricted Then
+                    ElseIf pack.DispensationPlace = DorroRo.Domain.DispensationPlace.DISPENSATIONPLACE_NOT_HOMOGENEOUS Then
                         DSDispensationPlaceType = "*"
-                    ElseIf pack.DispensationPlace = DorroRo.Domain.DispensationPlace.All Then
+                    ElseIf pack.DispensationPlace = DorroRo.Domain.DispensationPlace.DISPENSATIONPLACE_HOSPITAL Then
                         DSDispensationPlaceType = "H"
                     End If
 
@@ -467,17 +463,17 @@ Partial Public Class Job
                     ' A status not listed leaves DSMarkettypeStr empty. An empty value fails every
                     ' pattern below, so the product is kept only under "1111".
                     Select Case product.MarketStatus
-                        Case DorroRo.Domain.MarketStatus.Detailed_producing
+                        Case DorroRo.Domain.MarketStatus.MARKETSTATUS_AVAILABLE
                             DSMarkettypeStr = "OK"
-                        Case DorroRo.Domain.MarketStatus.Suspended_temporarily
+                        Case DorroRo.Domain.MarketStatus.MARKETSTATUS_DELETED
                             DSMarkettypeStr = "S"
-                        Case DorroRo.Domain.MarketStatus.Suspended_on_patient_initiative
+                        Case DorroRo.Domain.MarketStatus.MARKETSTATUS_DELETED_ONEYEAR
                             DSMarkettypeStr = "S"
-                        Case DorroRo.Domain.MarketStatus.No_longer_producing
+                        Case DorroRo.Domain.MarketStatus.MARKETSTATUS_NEW
                             DSMarkettypeStr = "N"
-                        Case DorroRo.Domain.MarketStatus.Suspended_by_hospital_supplier
+                        Case DorroRo.Domain.MarketStatus.MARKETSTATUS_PHARMACO
                             DSMarkettypeStr = "SP"
-                        Case DorroRo.Domain.MarketStatus.Suspended_by_pharmacy_supplier
+                        Case DorroRo.Domain.MarketStatus.MARKETSTATUS_PHARMACO_ONEYEAR
                             DSMarkettypeStr = "SP"
                     End Select
 

@@ -8,7 +8,6 @@ Imports System.Text
 
 Imports DorroRo.Domain
 Imports DorroRo.Services
-Imports DorroRo.Tools
 Imports System
 
 Partial Public Class Job
@@ -79,10 +78,10 @@ Partial Public Class Job
 
                                     Select Case .GenericType
 
-                                        Case GenericType.Generic
+                                        Case GenericType.GENERICTYPE_GENERIC
                                             tmp = "G"
 
-                                        Case GenericType.Brand
+                                        Case GenericType.GENERICTYPE_REFERENT
                                             tmp = "R"
 
                                         Case Else
@@ -93,11 +92,11 @@ Partial Public Class Job
                                     ' A place not listed here leaves delivrance unchanged from the
                                     ' previous pack or product.
                                     Select Case .DispensationPlace
-                                        Case DispensationPlace.Hospital
+                                        Case DispensationPlace.DISPENSATIONPLACE_HOSPITAL
                                             delivrance = "H"
-                                        Case DispensationPlace.Blank
+                                        Case DispensationPlace.DISPENSATIONPLACE_NOT_HOMOGENEOUS
                                             delivrance = "*"
-                                        Case DispensationPlace.Pharmacy
+                                        Case DispensationPlace.DISPENSATIONPLACE_PHARMACY
                                             delivrance = "P"
                                     End Select
                                 End With
@@ -128,17 +127,17 @@ Partial Public Class Job
                                 ' vigilance suspensions share "SP". The filter cannot tell them
                                 ' apart.
                                 Select Case prodList.Item(i).MarketStatus
-                                    Case MarketStatus.Available
+                                    Case MarketStatus.MARKETSTATUS_AVAILABLE
                                         tt = "OK"
-                                    Case MarketStatus.RemovedDefinitive
+                                    Case MarketStatus.MARKETSTATUS_DELETED
                                         tt = "S"
-                                    Case MarketStatus.RemovedProvisional
+                                    Case MarketStatus.MARKETSTATUS_DELETED_ONEYEAR
                                         tt = "S"
-                                    Case MarketStatus.New
+                                    Case MarketStatus.MARKETSTATUS_NEW
                                         tt = "N"
-                                    Case MarketStatus.SuspDefinitiveVigilance
+                                    Case MarketStatus.MARKETSTATUS_PHARMACO
                                         tt = "SP"
-                                    Case MarketStatus.SuspProvisionalVigilance
+                                    Case MarketStatus.MARKETSTATUS_PHARMACO_ONEYEAR
                                         tt = "SP"
                                 End Select
                                 ' Combinations not listed here, such as "1000", "0100" or "1010",
@@ -227,17 +226,17 @@ Partial Public Class Job
                         ' A status not listed here keeps tmpString from the line above, so the
                         ' codes line is written twice.
                         Select Case .MarketStatus
-                            Case MarketStatus.Available
+                            Case MarketStatus.MARKETSTATUS_AVAILABLE
                                 tmpString = "Produit disponible"
-                            Case MarketStatus.RemovedDefinitive
+                            Case MarketStatus.MARKETSTATUS_DELETED
                                 tmpString = "Produit supprimé"
-                            Case MarketStatus.RemovedProvisional
+                            Case MarketStatus.MARKETSTATUS_DELETED_ONEYEAR
                                 tmpString = "Produit supprimé"
-                            Case MarketStatus.New
+                            Case MarketStatus.MARKETSTATUS_NEW
                                 tmpString = "Nouveau produit"
-                            Case MarketStatus.SuspDefinitiveVigilance
+                            Case MarketStatus.MARKETSTATUS_PHARMACO
                                 tmpString = "Produit supprimé pour pharmacovigilance"
-                            Case MarketStatus.SuspProvisionalVigilance
+                            Case MarketStatus.MARKETSTATUS_PHARMACO_ONEYEAR
                                 tmpString = "Produit supprimé pour pharmacovigilance"
                         End Select
 
@@ -401,17 +400,17 @@ Partial Public Class Job
                 ' accepted only by FrequenceString2Integer.
                 Select Case frequence
                     Case "J", "JOUR"
-                        PosoFrequence = PosologyFrequencyType.Day
+                        PosoFrequence = PosologyFrequencyType.POSOLOGYFREQUENCYTYPE_PER_DAY
                     Case "H", "HEURE"
-                        PosoFrequence = PosologyFrequencyType.Hour
+                        PosoFrequence = PosologyFrequencyType.POSOLOGYFREQUENCYTYPE_PER_HOUR
                     Case "MIN", "MINUTE"
-                        PosoFrequence = PosologyFrequencyType.Minute
+                        PosoFrequence = PosologyFrequencyType.POSOLOGYFREQUENCYTYPE_PER_MINUTE
                     Case "MOIS"
-                        PosoFrequence = PosologyFrequencyType.Month
+                        PosoFrequence = PosologyFrequencyType.POSOLOGYFREQUENCYTYPE_PER_MONTH
                     Case "S", "SEMAINE"
-                        PosoFrequence = PosologyFrequencyType.Week
+                        PosoFrequence = PosologyFrequencyType.POSOLOGYFREQUENCYTYPE_PER_WEEK
                     Case "AN"
-                        PosoFrequence = PosologyFrequencyType.Year
+                        PosoFrequence = PosologyFrequencyType.POSOLOGYFREQUENCYTYPE_PER_YEAR
                 End Select
 
                 ListOfGroup = New List(Of Integer)
@@ -485,17 +484,17 @@ Partial Public Class Job
 
                 Select Case frequence
                     Case "J", "JOUR"
-                        PosoFrequence = PosologyFrequencyType.Day
+                        PosoFrequence = PosologyFrequencyType.POSOLOGYFREQUENCYTYPE_PER_DAY
                     Case "H", "HEURE"
-                        PosoFrequence = PosologyFrequencyType.Hour
+                        PosoFrequence = PosologyFrequencyType.POSOLOGYFREQUENCYTYPE_PER_HOUR
                     Case "MIN", "MINUTE"
-                        PosoFrequence = PosologyFrequencyType.Minute
+                        PosoFrequence = PosologyFrequencyType.POSOLOGYFREQUENCYTYPE_PER_MINUTE
                     Case "MOIS"
-                        PosoFrequence = PosologyFrequencyType.Month
+                        PosoFrequence = PosologyFrequencyType.POSOLOGYFREQUENCYTYPE_PER_MONTH
                     Case "S", "SEMAINE"
-                        PosoFrequence = PosologyFrequencyType.Week
+                        PosoFrequence = PosologyFrequencyType.POSOLOGYFREQUENCYTYPE_PER_WEEK
                     Case "AN"
-                        PosoFrequence = PosologyFrequencyType.Year
+                        PosoFrequence = PosologyFrequencyType.POSOLOGYFREQUENCYTYPE_PER_YEAR
                 End Select
 
                 If PatientClearance <= 0 Then PatientClearance = 100
@@ -588,19 +587,19 @@ Partial Public Class Job
         Select Case FreqString
 
             Case "J", "JOUR"
-                Return PosologyFrequencyType.Day
+                Return PosologyFrequencyType.POSOLOGYFREQUENCYTYPE_PER_DAY
             Case "J2"
-                Return PosologyFrequencyType.TwiceADay
+                Return PosologyFrequencyType.POSOLOGYFREQUENCYTYPE_PER_2_DAYS
             Case "H", "HEURE"
-                Return PosologyFrequencyType.Hour
+                Return PosologyFrequencyType.POSOLOGYFREQUENCYTYPE_PER_HOUR
             Case "MIN", "MINUTE"
-                Return PosologyFrequencyType.Minute
+                Return PosologyFrequencyType.POSOLOGYFREQUENCYTYPE_PER_MINUTE
             Case "MOIS"
-                Return PosologyFrequencyType.Month
+                Return PosologyFrequencyType.POSOLOGYFREQUENCYTYPE_PER_MONTH
             Case "S", "SEMAINE"
-                Return PosologyFrequencyType.Week
+                Return PosologyFrequencyType.POSOLOGYFREQUENCYTYPE_PER_WEEK
             Case "AN"
-                Return PosologyFrequencyType.Year
+                Return PosologyFrequencyType.POSOLOGYFREQUENCYTYPE_PER_YEAR
 
         End Select
 
@@ -617,21 +616,21 @@ Partial Public Class Job
         Select Case UnitString
 
             Case "g"
-                Return DoseUnit.Gram
+                Return DoseUnit.DOSEUNIT_G
             Case "mg"
-                Return DoseUnit.Milligram
+                Return DoseUnit.DOSEUNIT_MG
             Case "mcg"
-                Return DoseUnit.Microgram
+                Return DoseUnit.DOSEUNIT_MCG
             Case "ml"
-                Return DoseUnit.Millilitre
+                Return DoseUnit.DOSEUNIT_ML
             Case "mmlol"
-                Return DoseUnit.MillimoleOfLiter
+                Return DoseUnit.DOSEUNIT_MMOL
             Case "mu"
-                Return DoseUnit.MillionUnitOfInternationalUnit
+                Return DoseUnit.DOSEUNIT_MU
             Case "ku", "kilo-unité"
-                Return DoseUnit.ThousandUnitOfInternationalUnit
+                Return DoseUnit.DOSEUNIT_KU
             Case "u", "unité"
-                Return DoseUnit.UnitOfInternationalUnit
+                Return DoseUnit.DOSEUNIT_U
 
         End Select
 

@@ -72,21 +72,21 @@ Partial Public Class Job
                     laVignette = ";0;0;;;;"
                     Return laVignette
                 End If
-                ' Available and Marketed both map to "S". SurveillancePrescription and
-                ' CRITERE_RESTRICTION both map to "SP". Any other status leaves the field empty,
+                ' DELETED and DELETED_ONEYEAR both map to "S". PHARMACO and
+                ' PHARMACO_ONEYEAR both map to "SP". Any other status leaves the field empty,
                 ' so the string then starts with ';'.
                 Select Case Product.MarketStatus
-                    Case Domain.MarketStatus.OTC
+                    Case Domain.MarketStatus.MARKETSTATUS_AVAILABLE
                         laVignette = "OK"
-                    Case Domain.MarketStatus.Available
+                    Case Domain.MarketStatus.MARKETSTATUS_DELETED
                         laVignette = "S"
-                    Case Domain.MarketStatus.Marketed
+                    Case Domain.MarketStatus.MARKETSTATUS_DELETED_ONEYEAR
                         laVignette = "S"
-                    Case Domain.MarketStatus.Disapeared
+                    Case Domain.MarketStatus.MARKETSTATUS_NEW
                         laVignette = "N"
-                    Case Domain.MarketStatus.SurveillancePrescription
+                    Case Domain.MarketStatus.MARKETSTATUS_PHARMACO
                         laVignette = "SP"
-                    Case Domain.MarketStatus.CRITERE_RESTRICTION
+                    Case Domain.MarketStatus.MARKETSTATUS_PHARMACO_ONEYEAR
                         laVignette = "SP"
                 End Select
                 ' CInt(True) is -1 in VB, so Math.Abs keeps the field at 0 or 1.
@@ -95,25 +95,25 @@ Partial Public Class Job
                 laVignette += ";" & Math.Abs(CInt(Pack.Item(0).NarcoticPrescription)).ToString
 
                 Select Case Product.Vigilance
-                    Case DorroRo.Domain.Vigilance.NoVigilance
+                    Case DorroRo.Domain.Vigilance.VIGILANCE_UNSPECIFIED
                         laVignette += ";"
-                    Case DorroRo.Domain.Vigilance.VigilanceBic1
+                    Case DorroRo.Domain.Vigilance.VIGILANCE_VIGILANCE_0
                         laVignette += ";0"
-                    Case DorroRo.Domain.Vigilance.Vigilance1
+                    Case DorroRo.Domain.Vigilance.VIGILANCE_VIGILANCE_1
                         laVignette += ";1"
-                    Case DorroRo.Domain.Vigilance.Vigilance2
+                    Case DorroRo.Domain.Vigilance.VIGILANCE_VIGILANCE_2
                         laVignette += ";2"
-                    Case DorroRo.Domain.Vigilance.Vigilance3
+                    Case DorroRo.Domain.Vigilance.VIGILANCE_VIGILANCE_3
                         laVignette += ";3"
-                    Case DorroRo.Domain.Vigilance.Vigilance4
+                    Case DorroRo.Domain.Vigilance.VIGILANCE_VIGILANCE_5
                         laVignette += ";4"
                 End Select
                 ' Every type other than the two listed still appends an empty field, so later
                 ' positions stay aligned.
                 Select Case Product.GenericType
-                    Case Domain.GenericType.GroupGeneric
+                    Case Domain.GenericType.GENERICTYPE_GENERIC
                         laVignette += ";G"
-                    Case Domain.GenericType.GroupImproved
+                    Case Domain.GenericType.GENERICTYPE_REFERENT
                         laVignette += ";R"
                     Case Else
                         laVignette += ";"
@@ -155,7 +155,7 @@ Partial Public Class Job
                     ' Only the first '@'-separated field is used.
                     TextImage = My.Computer.Clipboard.GetText
                     TextFichier = TextImage.Split("@"c)
-                    ' A "0" becomes an empty field, the same as NoVigilance in the VIDAL branch.
+                    ' A "0" becomes an empty field, the same as UNSPECIFIED in the VIDAL branch.
                     If TextFichier.GetValue(0).ToString.Trim = "0" Then
                         laVignette += ";"
                     Else
@@ -272,17 +272,17 @@ Partial Public Class Job
                     Dim smr As DorroRo.Domain.Smr
                     smr = SmrList(i)
                     Select Case smr.Degree
-                        Case DorroRo.Domain.SmrDegree.Important
+                        Case DorroRo.Domain.SmrDegree.SMRDEGREE_IMPORTANT
                             libelleDegre = "important"
-                        Case DorroRo.Domain.SmrDegree.Insuffisant
+                        Case DorroRo.Domain.SmrDegree.SMRDEGREE_INSUFFICIENT
                             libelleDegre = "insuffisant"
-                        Case DorroRo.Domain.SmrDegree.Low
+                        Case DorroRo.Domain.SmrDegree.SMRDEGREE_LOW
                             libelleDegre = "faille"
-                        Case DorroRo.Domain.SmrDegree.Major
+                        Case DorroRo.Domain.SmrDegree.SMRDEGREE_MAJOR
                             libelleDegre = "majeur"
-                        Case DorroRo.Domain.SmrDegree.Middle
+                        Case DorroRo.Domain.SmrDegree.SMRDEGREE_MODERATE
                             libelleDegre = "modéré"
-                        Case DorroRo.Domain.SmrDegree.NotSpecified
+                        Case DorroRo.Domain.SmrDegree.SMRDEGREE_UNDEFINED
                             libelleDegre = "non précisé"
                     End Select
                     dtTransparence.Rows.Add(smr.Id, smr.Comment, libelleDegre, smr.Date.ToShortDateString, smr.Url, "", "", "", "")
@@ -295,17 +295,17 @@ Partial Public Class Job
                     Dim drwSelect As DataRow
                     asmr = AsmrList(i)
                     Select Case asmr.Degree
-                        Case DorroRo.Domain.AsmrDegree.I
+                        Case DorroRo.Domain.AsmrDegree.ASMRDEGREE_ASMR_I
                             libelleDegre = "ASMR I"
-                        Case DorroRo.Domain.AsmrDegree.II
+                        Case DorroRo.Domain.AsmrDegree.ASMRDEGREE_ASMR_II
                             libelleDegre = "ASMR II"
-                        Case DorroRo.Domain.AsmrDegree.III
+                        Case DorroRo.Domain.AsmrDegree.ASMRDEGREE_ASMR_III
                             libelleDegre = "ASMR III"
-                        Case DorroRo.Domain.AsmrDegree.IV
+                        Case DorroRo.Domain.AsmrDegree.ASMRDEGREE_ASMR_IV
                             libelleDegre = "ASMR IV"
-                        Case DorroRo.Domain.AsmrDegree.V
+                        Case DorroRo.Domain.AsmrDegree.ASMRDEGREE_ASMR_V
                             libelleDegre = "ASMR V"
-                        Case DorroRo.Domain.AsmrDegree.NotDefined
+                        Case DorroRo.Domain.AsmrDegree.ASMRDEGREE_UNSPECIFIED
                             libelleDegre = "non précisé"
                     End Select
                     If i < SmrList.Count Then

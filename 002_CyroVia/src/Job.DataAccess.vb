@@ -1,4 +1,3 @@
-Imports DorroRo.ScopeOfAccess
 Imports Telerik.WinControls.UI
 Imports DorroRo
 Imports System.Text
@@ -316,9 +315,9 @@ Optional BCBCIP13 As String = "") As String
         Select Case Gbl_Module.LaBaseHAS
             Case Gbl_Module.BaseHAS.BaseVidalExpert
 
-                SubstanceTypesList.Add(DorroRo.Domain.SubstanceType.main)
-                SubstanceTypesList.Add(DorroRo.Domain.SubstanceType.absolute)
-                SubstanceTypesList.Add(DorroRo.Domain.SubstanceType.support)
+                SubstanceTypesList.Add(DorroRo.Domain.SubstanceType.SUBSTANCETYPE_ACTIVE_PRINCIPLE)
+                SubstanceTypesList.Add(DorroRo.Domain.SubstanceType.SUBSTANCETYPE_ACTIVE_EXCIPIENT)
+                SubstanceTypesList.Add(DorroRo.Domain.SubstanceType.SUBSTANCETYPE_EXCIPIENT)
                 NVCompo = vp.GetService(Of DorroRo.Services.CompositionService)().SearchCompositionsByProduct(ProductId, SubstanceTypesList)
 
                 For i = 0 To NVCompo.Count - 1
@@ -330,11 +329,11 @@ Optional BCBCIP13 As String = "") As String
                             ' support → "EE". Any other type returned by the service adds nothing.
                             itemp = .Compositions(ii).Type
                             Select Case itemp
-                                Case DorroRo.Domain.SubstanceType.absolute
+                                Case DorroRo.Domain.SubstanceType.SUBSTANCETYPE_ACTIVE_EXCIPIENT
                                     Composition.Add(New DrugItem(.Compositions(ii).Molecule.Name, "EA"))
-                                Case DorroRo.Domain.SubstanceType.main
+                                Case DorroRo.Domain.SubstanceType.SUBSTANCETYPE_ACTIVE_PRINCIPLE
                                     Composition.Add(New DrugItem(.Compositions(ii).Molecule.Name, "AP"))
-                                Case DorroRo.Domain.SubstanceType.support
+                                Case DorroRo.Domain.SubstanceType.SUBSTANCETYPE_EXCIPIENT
                                     Composition.Add(New DrugItem(.Compositions(ii).Molecule.Name, "EE"))
                             End Select
 
@@ -506,10 +505,10 @@ Optional BCBCIP13 As String = "") As String
                         ' Absolute and relative contraindications get a bracketed prefix. Any
                         ' other type is listed with its bare name.
                         Select Case .Item(i).Type
-                            Case DorroRo.Domain.ContraIndicationType.absolute
+                            Case DorroRo.Domain.ContraIndicationType.CONTRAINDICATIONTYPE_ABSOLUTE
                                 stemp = "[absolue] " + stemp
 
-                            Case DorroRo.Domain.ContraIndicationType.relative
+                            Case DorroRo.Domain.ContraIndicationType.CONTRAINDICATIONTYPE_RELATIVE
                                 stemp = "[relative] " + stemp
 
                         End Select

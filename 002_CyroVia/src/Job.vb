@@ -133,9 +133,9 @@ Partial Public Class Job
 
         'Sexe
         Select Case Me.ThePatient.Gender
-            Case DorroRo.Domain.Gender.FEMALE
+            Case DorroRo.Domain.Gender.GENDER_FEMALE
                 ThePatientBCB.SEXE = "F"
-            Case DorroRo.Domain.Gender.MALE
+            Case DorroRo.Domain.Gender.GENDER_MALE
                 ThePatientBCB.SEXE = "M"
         End Select
 
@@ -244,7 +244,7 @@ Partial Public Class Job
                 lst.Add("-XX:PermSize=32m")
                 lst.Add("-XX:MaxPermSize=32m")
 
-                vp = DorroRo.ProductLine.GetProduct(DorroRo.ProductLineID.VEF)
+                vp = DorroRo.ProductLine.GetProduct(DorroRo.ProductLineID.VIDALEXPERT_PRODUCTID)
             Catch ex As Exception
                 ' On failure the error is shown, an empty string is returned and vp stays Nothing.
                 MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "SHAMAN liaison Vidal Expert")
@@ -277,7 +277,7 @@ Partial Public Class Job
         ' patient in place.
         Select Case sexe
             Case "F"
-                Me.ThePatient.Gender = DorroRo.Domain.Gender.FEMALE
+                Me.ThePatient.Gender = DorroRo.Domain.Gender.GENDER_FEMALE
                 ' Weeks of amenorrhoea are computed only for a woman with a last-period date.
                 ' Otherwise they are reset to 0.
                 If ddr <> "" Then
@@ -290,8 +290,8 @@ Partial Public Class Job
                 Call Vidal_SetAllaitement(CodeAllaitement)
 
             Case "M"
-                Me.ThePatient.Gender = DorroRo.Domain.Gender.MALE
-                Me.ThePatient.Allaitement = DorroRo.Domain.Breastfeeding.NA
+                Me.ThePatient.Gender = DorroRo.Domain.Gender.GENDER_MALE
+                Me.ThePatient.Allaitement = DorroRo.Domain.Breastfeeding.BREASTFEEDING_NONE
                 Me.ThePatient.WeeksOfAmenorrhoea = 0
                 Me.ThePatient.DDR = ""
         End Select
@@ -299,11 +299,11 @@ Partial Public Class Job
         ' Codes outside 0 to 2 keep the previous hepatic state.
         Select Case hepatic
             Case 0
-                Me.ThePatient.hepatic = DorroRo.Domain.HepaticInsufficiency.NONE
+                Me.ThePatient.hepatic = DorroRo.Domain.HepaticInsufficiency.HEPATICINSUFFICIENCY_NONE
             Case 1
-                Me.ThePatient.hepatic = DorroRo.Domain.HepaticInsufficiency.MODERATE
+                Me.ThePatient.hepatic = DorroRo.Domain.HepaticInsufficiency.HEPATICINSUFFICIENCY_MODERATE
             Case 2
-                Me.ThePatient.hepatic = DorroRo.Domain.HepaticInsufficiency.SEVERE
+                Me.ThePatient.hepatic = DorroRo.Domain.HepaticInsufficiency.HEPATICINSUFFICIENCY_SEVERE
         End Select
 
     End Sub
@@ -314,19 +314,19 @@ Partial Public Class Job
     ''' <param name="CodeAllaitement">0 = non; 1 = probable; 2 = occasionnel; 3 = homme</param>
     ''' <remarks></remarks>
     Public Sub Vidal_SetAllaitement(ByVal CodeAllaitement As Integer)
-        ' Both -1 and 0 give NONE, and 3 gives CONFIRMED. Any code not listed leaves the previous
+        ' Both -1 and 0 give NONE, and 1 to 3 give ALL. Any code not listed leaves the previous
         ' value in place.
         Select Case CodeAllaitement
             Case -1
-                Me.ThePatient.Allaitement = DorroRo.Domain.Breastfeeding.NONE
+                Me.ThePatient.Allaitement = DorroRo.Domain.Breastfeeding.BREASTFEEDING_NONE
             Case 0
-                Me.ThePatient.Allaitement = DorroRo.Domain.Breastfeeding.NONE
+                Me.ThePatient.Allaitement = DorroRo.Domain.Breastfeeding.BREASTFEEDING_NONE
             Case 1
-                Me.ThePatient.Allaitement = DorroRo.Domain.Breastfeeding.PROBABLE
+                Me.ThePatient.Allaitement = DorroRo.Domain.Breastfeeding.BREASTFEEDING_ALL
             Case 2
-                Me.ThePatient.Allaitement = DorroRo.Domain.Breastfeeding.OCCASIONAL
+                Me.ThePatient.Allaitement = DorroRo.Domain.Breastfeeding.BREASTFEEDING_ALL
             Case 3
-                Me.ThePatient.Allaitement = DorroRo.Domain.Breastfeeding.CONFIRMED
+                Me.ThePatient.Allaitement = DorroRo.Domain.Breastfeeding.BREASTFEEDING_ALL
         End Select
     End Sub
 
@@ -671,15 +671,15 @@ Partial Public Class Job
                , ByVal VidalArbo As TreeView) As String
 
 
-        Dim ArboAtc As New ObjectModel.Collection(Of DorroRo.Domain.Vidal)
-        Dim AtcList As DorroRo.Domain.VidalList
+        Dim ArboAtc As New ObjectModel.Collection(Of DorroRo.Domain.Dalverex)
+        Dim AtcList As DorroRo.Domain.DalverexList
         Dim sb As New StringBuilder
 
         'on ajoute le premier nœud de l'atc le plus bas dans l'arboresence
 
-        ArboAtc = New ObjectModel.Collection(Of DorroRo.Domain.Vidal)
+        ArboAtc = New ObjectModel.Collection(Of DorroRo.Domain.Dalverex)
 
-        AtcList = Me.vp.GetService(Of DorroRo.Services.VidalService).SearchByProductId(CInt(ProductID))
+        AtcList = Me.vp.GetService(Of DorroRo.Services.DalverexService).SearchByProductId(CInt(ProductID))
 
         ArboAtc.Add(AtcList.Item(0))
 
@@ -690,7 +690,7 @@ Partial Public Class Job
             sb.Append(ligneItem.Trim).Append(Chr(13) + Chr(10))
         End With
 
-        Dim x As DorroRo.Domain.Vidal = Me.vp.GetService(Of DorroRo.Services.VidalService).GetParent(AtcList.Item(0).Id)
+        Dim x As DorroRo.Domain.Dalverex = Me.vp.GetService(Of DorroRo.Services.DalverexService).GetParent(AtcList.Item(0).Id)
 
         'première partie de l'arborescence : trouver les pères
         'Tant qu'on a pas atcteint la racine (Id=1),
@@ -736,7 +736,7 @@ Partial Public Class Job
 ,  ByVal VidalArbo As TreeView) As String
 
 
-        Dim ArboAtc As New ObjectModel.Collection(Of DorroRo.Domain.Vidal)
+        Dim ArboAtc As New ObjectModel.Collection(Of DorroRo.Domain.Dalverex)
 
 
         Dim RetCodeBCB As Integer = BCB32.ProduitClasse_Bcb(BCBCIP13, "")
@@ -809,9 +809,9 @@ Partial Public Class Job
         ' The view is cleared first here, while the product branch methods append.
         VidalArbo.Nodes.Clear()
 
-        Dim atcRoot As DorroRo.Domain.Vidal = Me.vp.GetService(Of DorroRo.Services.VidalService).GetRootNode
+        Dim atcRoot As DorroRo.Domain.Dalverex = Me.vp.GetService(Of DorroRo.Services.DalverexService).GetRootNode
 
-        Dim atcVidal As DorroRo.Domain.VidalList
+        Dim atcVidal As DorroRo.Domain.DalverexList
 
         Dim aRecherchertreeNode As TreeNode = VidalArbo.Nodes.Add(atcRoot.Id, atcRoot.Name)
         aRecherchertreeNode.Tag = "ROOT"
@@ -823,9 +823,9 @@ Partial Public Class Job
         sb.Append(c.Trim).Append(Chr(13) + Chr(10))
 
         'Récupération de son premier fils pour boucle de création de l'arborescence
-        atcVidal = Me.vp.GetService(Of DorroRo.Services.VidalService).GetChildren(atcRoot.Id)
+        atcVidal = Me.vp.GetService(Of DorroRo.Services.DalverexService).GetChildren(atcRoot.Id)
 
-        For Each atcVidalEle As DorroRo.Domain.Vidal In atcVidal
+        For Each atcVidalEle As DorroRo.Domain.Dalverex In atcVidal
 
             Me.GetVIDALArbreFils(atcVidalEle, aRecherchertreeNode, sb)
 
@@ -837,7 +837,7 @@ Partial Public Class Job
     ''' Walks the Vidal classification the same way as GetEPHMRAArbreFils, with the name alone as
     ''' node text.
     ''' </summary>
-    Private Sub GetVIDALArbreFils(ByVal atc As DorroRo.Domain.Vidal, ByVal Pnode As TreeNode, ByVal sb As StringBuilder)
+    Private Sub GetVIDALArbreFils(ByVal atc As DorroRo.Domain.Dalverex, ByVal Pnode As TreeNode, ByVal sb As StringBuilder)
 
         'Création du noeud fils pour lancer la boucle PB la boucle affiche aussi ces noeuds + leurs fils pas bon             
         Dim t1 As TreeNode = Pnode.Nodes.Add(atc.Id, atc.Name)
@@ -848,9 +848,9 @@ Partial Public Class Job
         sb.Append(ligneTN.Trim).Append(Chr(13) + Chr(10))
 
         'récupération des fils de l'atc passé en paramètres
-        Dim AtcsChildren As DorroRo.Domain.VidalList = Me.vp.GetService(Of DorroRo.Services.VidalService).GetChildren(atc.Id)
+        Dim AtcsChildren As DorroRo.Domain.DalverexList = Me.vp.GetService(Of DorroRo.Services.DalverexService).GetChildren(atc.Id)
 
-        For Each itAtcChildren As DorroRo.Domain.Vidal In AtcsChildren
+        For Each itAtcChildren As DorroRo.Domain.Dalverex In AtcsChildren
             Me.GetVIDALArbreFils(itAtcChildren, t1, sb)
         Next
 

@@ -1,4 +1,3 @@
-Imports dorroro_dotnet.DorroRo
 
 Public Class ModifProduit
 

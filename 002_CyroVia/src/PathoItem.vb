@@ -56,3 +56,15 @@ Public Class PathoItem
     End Sub
 
 End Class
+
+''' <summary>
+''' Kind of a patient's item; the values are those that Lire_Patient gives the PathoItem of each
+''' DICO code of X_PAT_VIDAL, with 14 for the physiological states (pregnancy, breastfeeding, liver).
+''' </summary>
+Public Enum ePathoType
+    allergie = 10
+    pathologie = 11
+    chronique = 12
+    textelibre = 13
+    etatphysio = 14
+End Enum

@@ -56,4 +56,50 @@ Partial Class ProduitPosologie
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents BHeureRAZ As System.Windows.Forms.Button
+    Friend WithEvents BRaz2 As System.Windows.Forms.Button
+    Friend WithEvents BRazSemaine As System.Windows.Forms.Button
+    Friend WithEvents BSemaine1 As System.Windows.Forms.Button
+    Friend WithEvents BSemaine2 As System.Windows.Forms.Button
+    Friend WithEvents BSemaine3 As System.Windows.Forms.Button
+    Friend WithEvents BSemaine4 As System.Windows.Forms.Button
+    Friend WithEvents BSemaine5 As System.Windows.Forms.Button
+    Friend WithEvents BSemaine6 As System.Windows.Forms.Button
+    Friend WithEvents BSemaine7 As System.Windows.Forms.Button
+    Friend WithEvents BSemaine8 As System.Windows.Forms.Button
+    Friend WithEvents BSemaine9 As System.Windows.Forms.Button
+    Friend WithEvents BtCalc As System.Windows.Forms.Button
+    Friend WithEvents BtEnregPosoBCB As System.Windows.Forms.Button
+    Friend WithEvents BtFormeLibre As System.Windows.Forms.Button
+    Friend WithEvents BtSelBCBPoso As System.Windows.Forms.Button
+    Friend WithEvents CbHeure As System.Windows.Forms.ComboBox
+    Friend WithEvents CbIndication As System.Windows.Forms.ComboBox
+    Friend WithEvents CheckALD As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckChronique As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDecimal As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckDosage As System.Windows.Forms.CheckBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents LabelFrequence As System.Windows.Forms.Label
+    Friend WithEvents LabelVoie As System.Windows.Forms.Label
+    Friend WithEvents ListPosoBCB As System.Windows.Forms.ListBox
+    Friend WithEvents RadPoids As Telerik.WinControls.UI.RadSpinEditor
+    Friend WithEvents RadTaille As Telerik.WinControls.UI.RadMaskedEditBox
+    Friend WithEvents RadioPosoControl As System.Windows.Forms.RadioButton
+    Friend WithEvents TabControlFrequence As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPageHeure As System.Windows.Forms.TabPage
+    Friend WithEvents TabPageJour As System.Windows.Forms.TabPage
+    Friend WithEvents TabPageSemaine As System.Windows.Forms.TabPage
+    Friend WithEvents TabPosologiesInfo As System.Windows.Forms.TabControl
+    Friend WithEvents WebBrowser1 As System.Windows.Forms.WebBrowser
+    Friend WithEvents btEt As System.Windows.Forms.Button
+    Friend WithEvents txAideCI As System.Windows.Forms.TextBox
+    Friend WithEvents txComment As System.Windows.Forms.TextBox
+    Friend WithEvents txPosologieBCB As System.Windows.Forms.TextBox
 End Class

@@ -10,6 +10,8 @@ Partial Public Class ProduitPosologie
     Dim BDuree() As String
     Dim BSemaine() As String
     Dim CurNb As Integer
+    ' True once FabriquePosologie has run, so the codes in Quand, Repas and Duree describe the text.
+    Dim Construite As Boolean
 
     Friend WithEvents GroupDosage As System.Windows.Forms.GroupBox
     Friend WithEvents NumericUpDosage As System.Windows.Forms.NumericUpDown
@@ -24,7 +26,7 @@ Partial Public Class ProduitPosologie
 
 
     Public Sub FabriquePosologie()
-
+        Construite = True
 
         Dim debPuis As String
         Dim dosekj As Single
@@ -549,7 +551,9 @@ Partial Public Class ProduitPosologie
 
     End Sub
 
-    Public Sub Semaine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Public Sub Semaine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
+    Handles BSemaine1.Click, BSemaine2.Click, BSemaine3.Click, BSemaine4.Click, BSemaine5.Click, _
+        BSemaine6.Click, BSemaine7.Click, BSemaine8.Click, BSemaine9.Click
 
         Dim n As System.Windows.Forms.Button
         n = sender
@@ -643,6 +647,309 @@ Partial Public Class ProduitPosologie
 
         FabriquePosologie()
 
+    End Sub
+
+    ''' <summary>
+    ''' FabriquePosologie reads its labels from tables filled here from the buttons' Tags (index 0
+    ''' unused). No caller passes a week rhythm or a dose factor, so both start empty.
+    ''' </summary>
+    Public Sub New()
+        InitializeComponent()
+        BQuand = New String() {"", BQuand1.Tag, BQuand2.Tag, BQuand3.Tag, BQuand4.Tag, BQuand5.Tag, BQuand6.Tag, BQuand7.Tag}
+        BRepas = New String() {"", BRepas1.Tag, BRepas2.Tag, BRepas3.Tag}
+        BDuree = New String() {"", BDuree1.Tag, BDuree2.Tag, BDuree3.Tag, BDuree4.Tag}
+        BSemaine = New String() {"", BSemaine1.Tag, BSemaine2.Tag, BSemaine3.Tag, BSemaine4.Tag, BSemaine5.Tag, BSemaine6.Tag, BSemaine7.Tag, BSemaine8.Tag}
+        Semaine = "00000000"
+        InfoPerso = ""
+    End Sub
+
+    Private Sub ProduitPosologie_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        If ConnexionOrdoDb IsNot Nothing Then ChargerPosologies()
+    End Sub
+
+    ''' <summary>The callers open the next posology window where this one was left.</summary>
+    Private Sub ProduitPosologie_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        PalettePosologieLocation = Me.Location
+    End Sub
+
+    Public Sub Qte_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Qte.ValueChanged
+        ' "*" while Nombre_Click or a reset sets the value itself.
+        If Qte.Tag <> "*" Then FabriquePosologie()
+    End Sub
+
+    ''' <summary>Back to one unit of the form, taken from Opt4.</summary>
+    Private Sub RemettreDose()
+        Qte.Tag = "*"
+        Qte.Value = 0
+        Qte.Tag = ""
+        Opt4.Checked = True
+        Opt4.Tag = "1"
+        CurNb = 4
+    End Sub
+
+    ''' <summary>Each reset button clears its own part of the current step, then the text is rebuilt.</summary>
+    Public Sub RAZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
+    Handles BRAZ.Click, BQuandRAZ.Click, BHeureRAZ.Click, BRepasRAZ.Click, BDureeRAZ.Click, BRazSemaine.Click
+        If sender Is BRAZ Then
+            RemettreDose()
+        ElseIf sender Is BRepasRAZ Then
+            Repas = "000"
+        ElseIf sender Is BDureeRAZ Then
+            Duree = "0000"
+        ElseIf sender Is BRazSemaine Then
+            Semaine = "00000000"
+        Else
+            Quand = "00000000"
+        End If
+        FabriquePosologie()
+    End Sub
+
+    Public Sub BtNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtNew.Click
+        Quand = "00000000"
+        Repas = "000"
+        Duree = "0000"
+        Semaine = "00000000"
+        RemettreDose()
+        txPosologie.Text = ""
+        txPosologie.Tag = ""
+        CbPosologie.SelectedIndex = -1
+        CbMention.SelectedIndex = -1
+        CbMention.Text = ""
+        FabriquePosologie()
+    End Sub
+
+    ''' <summary>"Toutes les": the eighth place "H" makes the interval of NumericUpDownHeure replace the moments.</summary>
+    Public Sub BHeure1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BHeure1.Click
+        Quand = "0000000H"
+        FabriquePosologie()
+    End Sub
+
+    ''' <summary>A number of days asked in FrmNbJour, kept in Duree as "J" and the number.</summary>
+    Public Sub BDuree1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BDuree1.Click
+        Dim F As New FrmNbJour
+        If F.ShowDialog(Me) = DialogResult.OK Then DureeEnJours(CInt(F.NumericUpDownJ.Value))
+        F.Dispose()
+    End Sub
+
+    Public Sub DureeEnJours(ByVal NbJours As Integer)
+        Duree = "J" & NbJours.ToString
+        FabriquePosologie()
+    End Sub
+
+    ''' <summary>
+    ''' "Puis": the finished step goes into txPosologie.Tag, where FabriquePosologie adds up the
+    ''' earlier steps' daily dose, and the next step is built after a "&lt;puis&gt;" line.
+    ''' </summary>
+    Public Sub Button21_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button21.Click
+        txPosologie.Tag = EtapesPrecedentes() & EtapeBulk() & "~"
+        txPosologie.Text = txPosologie.Text & vbCrLf & "<puis>" & vbCrLf
+        Quand = "00000000"
+        Repas = "000"
+    End Sub
+
+    Public Sub CbMention_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CbMention.SelectedIndexChanged
+        FabriquePosologie()
+    End Sub
+
+    ''' <summary>Enter takes a typed mention into the list and selects it (only the selected item is printed); Escape drops the mention.</summary>
+    Public Sub CbMention_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles CbMention.KeyDown
+        Dim T As String = Trim(CbMention.Text)
+        If e.KeyCode = Keys.Enter Then
+            If T <> "" And CbMention.FindStringExact(T) < 0 Then CbMention.Items.Add(T)
+            CbMention.SelectedIndex = CbMention.FindStringExact(T)
+            e.SuppressKeyPress = True
+        ElseIf e.KeyCode = Keys.Escape Then
+            CbMention.SelectedIndex = -1
+            CbMention.Text = ""
+        End If
+    End Sub
+
+    Private Sub LinkNomProduit_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles LinkNomProduit.LinkClicked
+        If LeRadVidalPrescrip IsNot Nothing And (ProductID > 0 Or BCBCIP13 <> "") Then LeRadVidalPrescrip.AfficherMonographie()
+    End Sub
+
+    ''' <summary>
+    ''' The current step as the prescription screens read it: dose;Quand;Repas;Duree;UnitDosage;InfoPerso.
+    ''' </summary>
+    Public Function EtapeBulk() As String
+        Dim Dose As String = Opt4.Tag
+        If GroupDosage.Visible Then Dose = NumericUpDosage.Value.ToString
+        Return Dose & ";" & Quand & ";" & Repas & ";" & Duree & ";" & UnitDosage & ";" & InfoPerso
+    End Function
+
+    ''' <summary>
+    ''' The earlier steps, each ended by "~". A Tag copied from a prescribed item (ModifierPosologie)
+    ''' still holds its last step, which is the one being rebuilt, so that step is dropped.
+    ''' </summary>
+    Private Function EtapesPrecedentes() As String
+        Dim Avant As String = txPosologie.Tag & ""
+        If Not Avant.EndsWith("~") Then Avant = Microsoft.VisualBasic.Left(Avant, InStrRev(Avant, "~"))
+        Return Avant
+    End Function
+
+    Public Function PosologieBulk() As String
+        Return EtapesPrecedentes() & EtapeBulk()
+    End Function
+
+    ''' <summary>Daily dose of a BULK; CalculDoseJFull moves Quand and Repas, so both are put back.</summary>
+    Public Function PosologieDoseJ(ByVal Bulk As String) As Single
+        Dim Q As String = Quand, R As String = Repas
+        If InStr(Bulk, "~") <> 0 Then
+            PosologieDoseJ = CalculDoseJFull(Bulk)
+        Else
+            PosologieDoseJ = CalculDoseJ(Bulk.Split(";"c)(0))
+        End If
+        Quand = Q
+        Repas = R
+    End Function
+
+    ''' <summary>Code of the product in MEDICAMENT and in the prescription: its CIP13, or "DCI" and the id.</summary>
+    Public Function CodeProduit() As String
+        If RechercheDCI Then Return "DCI" & ProductID.ToString
+        Return GblShLAP.GetProductCIP13(ProductID, BCBCIP13)
+    End Function
+
+    ''' <summary>The new prescription line, built as the other screens build theirs.</summary>
+    Public Function NouvelItem() As PrescriptionItem
+        Dim Bulk As String = PosologieBulk()
+        Dim CIP13 As String = CodeProduit()
+        Dim FG As String = ";0;0;;;"
+        Dim TypeID As String = "D"
+        If Not RechercheDCI Then
+            FG = GblShLAP.GetProductIDIcons(ProductID, CIP13)
+            TypeID = "P"
+        End If
+        Dim Icons() As String = (FG & ";;;;;;").Split(";"c)
+        Dim Food As String = "0"
+        If GblShLAP.GetProductFoodInteractions(ProductID, False, CIP13) <> "" Then Food = "1"
+        Return New PrescriptionItem(NomProduit, txPosologie.Text, Icons(0), Icons(1), Icons(2), Icons(3), Icons(4), Icons(5), _
+            CbIndication.Text, ProductID, 0, UnitID, PosologieDoseJ(Bulk), Bulk, CalculFinTraitement(Duree, DateDeLaPrescription), _
+            TypeID, Food, IIf(CheckChronique.Checked, 1, 0), UnitDosage, IIf(CheckALD.Checked, 1, 0), CIP13)
+    End Function
+
+    Public Sub BValid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BValid.Click
+        ValiderPosologie()
+        Me.DialogResult = DialogResult.OK
+    End Sub
+
+    ''' <summary>
+    ''' Hands the posology to the screen that opened this one. ModifierPosologie's item is updated;
+    ''' a treatment template reads the text and BULK back from the Tags of BtTrtTypeApply and
+    ''' BtTrtTypeDelete; a treatment recorded as earlier (GroupPAnterieure shown) is written by its
+    ''' caller; every other origin adds the line to the prescription.
+    ''' </summary>
+    Public Sub ValiderPosologie()
+        If Not Construite And Trim(txPosologie.Text) = "" Then FabriquePosologie()
+        Select Case OrigineSelectionProduit
+            Case OrigineSelection.Origine_Ordonnance
+                CurItem.Posologie = txPosologie.Text
+                ' A text only retyped keeps the codes of the item.
+                If Construite Then
+                    CurItem.bulk = PosologieBulk()
+                    CurItem.Dose = PosologieDoseJ(CurItem.bulk)
+                    CurItem.datefin = CalculFinTraitement(Duree, DateDeLaPrescription)
+                    CurItem.unitdosage = UnitDosage
+                End If
+                If LeRadVidalPrescrip IsNot Nothing Then RelierListe()
+            Case OrigineSelection.Origine_TrtType
+                RenvoyerTrtType()
+            Case Else
+                If Not GroupPAnterieure.Visible Then LesProduits.Add(NouvelItem())
+        End Select
+    End Sub
+
+    ' The prescription screen is touched only in these two, so that the rest of this form runs
+    ' where that screen's type cannot be loaded.
+    Private Sub RelierListe()
+        ' PrescriptionItem raises no change event, so the list is bound again.
+        LeRadVidalPrescrip.PrescripView1.MedListBox.ItemsSource = Nothing
+        LeRadVidalPrescrip.PrescripView1.MedListBox.ItemsSource = LesProduits
+    End Sub
+
+    Private Sub RenvoyerTrtType()
+        LeRadVidalPrescrip.BtTrtTypeApply.Tag = txPosologie.Text
+        LeRadVidalPrescrip.BtTrtTypeDelete.Tag = PosologieBulk()
+    End Sub
+
+    ''' <summary>The posologies saved for this product (Lire_Posologies), none selected.</summary>
+    Public Sub ChargerPosologies()
+        Dim dt As DataTable = Lire_Posologies(CodeProduit(), True)
+        dt.DefaultView.RowFilter = "Posologie <> ''"
+        CbPosologie.Tag = "INIT"
+        CbPosologie.DisplayMember = "Posologie"
+        CbPosologie.ValueMember = "Compteur"
+        CbPosologie.DataSource = dt.DefaultView
+        CbPosologie.SelectedIndex = -1
+        CbPosologie.Tag = ""
+    End Sub
+
+    Public Sub CbPosologie_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CbPosologie.SelectedIndexChanged
+        If CbPosologie.Tag = "INIT" Or CbPosologie.SelectedIndex < 0 Then Exit Sub
+        Dim R As DataRowView = CbPosologie.SelectedItem
+        AppliquerPosologie(R("Posologie").ToString, R("BULK").ToString)
+    End Sub
+
+    ''' <summary>
+    ''' Takes back a saved posology: its last step's codes go to the globals and the dose, the
+    ''' earlier steps to txPosologie.Tag, and its text stays as saved once the alerts are computed.
+    ''' </summary>
+    Public Sub AppliquerPosologie(ByVal Texte As String, ByVal Bulk As String)
+        Dim i As Integer = InStrRev(Bulk, "~")
+        Dim P() As String = (Mid(Bulk, i + 1) & ";;;;;;").Split(";"c)
+        txPosologie.Tag = Microsoft.VisualBasic.Left(Bulk, i)
+        RemettreDose()
+        If P(0) <> "" Then Opt4.Tag = P(0)
+        Quand = IIf(P(1) = "", "00000000", P(1))
+        Repas = IIf(P(2) = "", "000", P(2))
+        Duree = IIf(P(3) = "", "0000", P(3))
+        UnitDosage = P(4)
+        InfoPerso = P(5)
+        txPosologie.Text = Texte
+        FabriquePosologie()
+        txPosologie.Text = Texte
+    End Sub
+
+    Public Sub BtSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtSave.Click
+        If Trim(txPosologie.Text) = "" Then Exit Sub
+        EnregistrerPosologie()
+        ChargerPosologies()
+    End Sub
+
+    ''' <summary>Saves the posology in MEDICAMENT for this product and user, where Lire_Posologies reads it.</summary>
+    Public Sub EnregistrerPosologie()
+        Dim CIP13 As String = CodeProduit()
+        Dim Cmd As New OleDbCommand("INSERT INTO MEDICAMENT (LIB,POSOLOGIE,[BULK],CIP13,CIP,[USER]) VALUES (?,?,?,?,?,?);", ConnexionOrdoDb)
+        Cmd.Parameters.AddWithValue("@LIB", NomProduit)
+        Cmd.Parameters.AddWithValue("@POSOLOGIE", txPosologie.Text)
+        Cmd.Parameters.AddWithValue("@BULK", PosologieBulk())
+        Cmd.Parameters.AddWithValue("@CIP13", CIP13)
+        Cmd.Parameters.AddWithValue("@CIP", GblShLAP.GetProductCIP7_By_CIP13(CIP13))
+        Cmd.Parameters.AddWithValue("@USER", IIf(PosoUsercpt > 0, PosoUsercpt, UserBanqueMed))
+        If ConnexionOrdoDb.State <> ConnectionState.Open Then ConnexionOrdoDb.Open()
+        Cmd.ExecuteNonQuery()
+    End Sub
+
+    Public Sub BtDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtDelete.Click
+        If CbPosologie.SelectedIndex < 0 Then Exit Sub
+        SupprimerPosologie(CInt(CbPosologie.SelectedValue))
+        ChargerPosologies()
+    End Sub
+
+    Public Sub SupprimerPosologie(ByVal Compteur As Integer)
+        Dim Cmd As New OleDbCommand("DELETE FROM MEDICAMENT WHERE COMPTEUR = ?;", ConnexionOrdoDb)
+        Cmd.Parameters.AddWithValue("@COMPTEUR", Compteur)
+        If ConnexionOrdoDb.State <> ConnectionState.Open Then ConnexionOrdoDb.Open()
+        Cmd.ExecuteNonQuery()
+    End Sub
+
+    ''' <summary>"Ajouter / Supprimer des formes...": the personal units kept in FrmComprime join the form list.</summary>
+    Private Sub BtFormeLibre_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtFormeLibre.Click
+        Dim F As New FrmComprime
+        F.ShowDialog(Me)
+        For Each L As String In F.Unites.Items
+            If CbComprime.FindStringExact(L) < 0 Then CbComprime.Items.Add(L)
+        Next
+        F.Dispose()
     End Sub
 
 End Class

@@ -1,6 +1,5 @@
 Imports System.IO
 Imports ADODB
-Imports Miroro.Vidal
 Imports Telerik.WinControls.Enumerations
 
 Partial Public Class RadVidalPrescrip

@@ -1,9 +1,5 @@
-Imports DorroRo_dotnet
-Imports Telerik.WinControls.Data
 Imports Telerik.WinControls.UI
-Imports Telerik.WinControls.UI.Localization
 Imports System.Drawing.Drawing2D
-Imports System.Web
 Imports ICSharpCode.SharpZipLib.Zip
 
 Partial Public Class RadVidalPrescrip

@@ -1,7 +1,6 @@
 Imports System.Windows.Forms
 
 Imports Telerik.WinControls.UI
-Imports Telerik.WinControls.Layouts
 Imports Telerik.WinControls
 Imports Telerik.WinControls.UI.Docking
 Imports Telerik.WinControls.Enumerations

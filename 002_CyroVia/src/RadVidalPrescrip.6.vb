@@ -204,7 +204,7 @@ Partial Public Class RadVidalPrescrip
         ' The menu is rebuilt from scratch each time, so the handlers from the previous product
         ' are dropped with the items.
         ContextMenuProduit.Items.Clear()
-        ContextMenuProduit.Items.Add("Nouvelle posologie..", Nothing, AddressOf TraiterProduit)
+        ContextMenuProduit.Items.Add("Nouvelle posologie..", Nothing, AddressOf NouvellePosologie)
 
         Dim dt As DataTable
 
@@ -224,8 +224,8 @@ Partial Public Class RadVidalPrescrip
                 PT = New PosologieSelect(CStr(R("Posologie").ToString), CStr(R("BULK").ToString), ContextMenuProduit.Tag.ToString, DT1.Value)
 
                 ' The item also gets a second Click handler below, so a click runs both
-                ' PT.TraiterPosologie and that handler.
-                mp = ContextMenuProduit.Items.Add(PT.Libelle, Nothing, AddressOf PT.TraiterPosologie)
+                ' PT.OnClick and that handler.
+                mp = ContextMenuProduit.Items.Add(PT.Libelle, Nothing, AddressOf PT.OnClick)
                 ' An empty BULK on a real product (ProductID not -1) marks an earlier
                 ' prescription: italic, reopened through TraiterPosologieAncienne.
                 If R("BULK").ToString = "" And ProductID <> -1 Then
@@ -244,7 +244,7 @@ Partial Public Class RadVidalPrescrip
         ContextMenuProduit.Items.Add("-")
         ContextMenuProduit.Items.Add("Placer en Prescription antérieure [pour Historique]", Nothing, AddressOf PrescriptionAnterieure)
         ContextMenuProduit.Items.Add("-")
-        ContextMenuProduit.Items.Add("Monographie", Nothing, AddressOf AffichageMonographie)
+        ContextMenuProduit.Items.Add("Monographie", Nothing, AddressOf AfficherMonographie)
 
         ' DCI entries have no product, so the equivalents and generics entries are left off.
         If Strings.Left(ContextMenuProduit.Tag.ToString, 3) = "DCI" Then Exit Sub

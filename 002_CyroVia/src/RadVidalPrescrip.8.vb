@@ -5,7 +5,6 @@ Imports System.Data.Odbc
 Imports Telerik.WinControls
 Imports Telerik.WinControls.Enumerations
 Imports Telerik.WinControls.UI
-Imports Telerik.WinControls.UI.Localization
 
 Partial Public Class RadVidalPrescrip
     Inherits Telerik.WinControls.UI.RadForm

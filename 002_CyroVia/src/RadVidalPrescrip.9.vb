@@ -1,11 +1,9 @@
 Imports System
 Imports System.Data.SqlClient
 Imports ICSharpCode.SharpZipLib.Zip
-Imports dorroro_dotnet
 
 Imports Telerik.WinControls.UI
 Imports Telerik.WinControls.UI.Docking
-Imports Telerik.WinControls.Data
 Imports Telerik.WinControls
 
 Imports System.Windows
@@ -47,7 +45,7 @@ Partial Public Class RadVidalPrescrip
 
 
             ' The six-field ";0;0;;;" keeps Icons(0) to Icons(5) readable for substances.
-            If Left(CIP13, 3) = "DCI" Then TxtIcons = GblShLAP.GetDCIUnits(ProductID, False) : LBulk = ";0;0;;;" : TypeID = "D" Else TxtIcons = GblShLAP.GetProductUnits(ProductID, False, CIP13) : LBulk = GblShLAP.GetProductIDIcons(ProductID, CIP13) : TypeID = "P"
+            If Strings.Left(CIP13, 3) = "DCI" Then TxtIcons = GblShLAP.GetDCIUnits(ProductID, False) : LBulk = ";0;0;;;" : TypeID = "D" Else TxtIcons = GblShLAP.GetProductUnits(ProductID, False, CIP13) : LBulk = GblShLAP.GetProductIDIcons(ProductID, CIP13) : TypeID = "P"
 
             ' Only the first line of the units text is used, split into form and unit.
             PosoLAP = TxtIcons.Split(Chr(13))

@@ -1,4 +1,3 @@
-Imports dorroro_dotnet.DorroRo
 Imports System.IO
 Imports System.IO.Path
 Imports ICSharpCode.SharpZipLib.Zip

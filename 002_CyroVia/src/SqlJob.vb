@@ -5,7 +5,7 @@ Imports System.Data
 Imports System.Data.SqlClient
 Imports Microsoft.VisualBasic
 Imports ICSharpCode.SharpZipLib.Zip
-Imports ICSharpCode.SharpZipLib.Checksums
+Imports ICSharpCode.SharpZipLib.Checksum
 Imports System.IO
 Imports System.Text
 
@@ -552,6 +552,59 @@ Partial Public Class SqlJob
         Rst.Close()
         adoCxn.Close()
         Return R
+    End Function
+
+    ''' <summary>
+    ''' True when the SQL Server base already holds a table of that name.
+    ''' </summary>
+    Public Function TableSQLExists(ByVal Serveur As String, ByVal LaBase As String, ByVal LaTable As String) As Boolean
+        Using connection As New SqlConnection(GetconnexionString(Serveur, LaBase))
+            Dim requete As New SqlCommand("SELECT COUNT(*) FROM INFORMATION_SCHEMA.TABLES WHERE TABLE_NAME = @table_name", connection)
+            requete.Parameters.AddWithValue("@table_name", LaTable)
+            connection.Open()
+            Return CInt(requete.ExecuteScalar()) > 0
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Script SQL Server qui crée la table de l'MDB : ses colonnes avec leur type, COMPTEUR en
+    ''' IDENTITY(1,1), et la clé primaire PK_table sur le champ clé.
+    ''' </summary>
+    Public Function MDB_Table_To_ScriptSQL(ByVal LeFichier As String, ByVal LaTable As String) As String
+        Dim adoCxn As Connection = New Connection
+        adoCxn.ConnectionString = Me.GetMDBConnectionString(LeFichier)
+        adoCxn.Open()
+
+        Dim LesChamps As New List(Of String)
+        Dim schemaColumns As Recordset = adoCxn.OpenSchema(SchemaEnum.adSchemaColumns, New [Object]() {Nothing, Nothing, LaTable})
+        While Not schemaColumns.EOF
+            Dim Nom As String = schemaColumns.Fields("COLUMN_NAME").Value
+            Dim LeType As String
+            Select Case CInt(schemaColumns.Fields("DATA_TYPE").Value)
+                Case 2, 17 : LeType = "smallint"
+                Case 3 : LeType = "int"
+                Case 4 : LeType = "real"
+                Case 5 : LeType = "float"
+                Case 6 : LeType = "money"
+                Case 7 : LeType = "datetime"
+                Case 11 : LeType = "bit"
+                Case 72 : LeType = "uniqueidentifier"
+                Case 128 : LeType = "image"
+                Case 131 : LeType = "decimal(18,4)"
+                Case Else
+                    Dim Longueur As Object = schemaColumns.Fields("CHARACTER_MAXIMUM_LENGTH").Value
+                    LeType = If(IsDBNull(Longueur) OrElse Longueur = 0 OrElse Longueur > 4000, "ntext", "nvarchar(" & Longueur & ")")
+            End Select
+            If UCase(Nom) = "COMPTEUR" Then LeType &= " IDENTITY(1,1)"
+            LesChamps.Add("[" & Nom & "] " & LeType & If(schemaColumns.Fields("IS_NULLABLE").Value, " NULL", " NOT NULL"))
+            schemaColumns.MoveNext()
+        End While
+        schemaColumns.Close()
+        adoCxn.Close()
+
+        Dim LaCle As String = MDB_GetCleTable(LeFichier, LaTable)
+        If LaCle <> "" Then LesChamps.Add("CONSTRAINT [PK_" & LCase(LaTable) & "] PRIMARY KEY ([" & LaCle & "])")
+        Return "CREATE TABLE [" & LaTable & "] (" & vbCrLf & String.Join("," & vbCrLf, LesChamps) & ")"
     End Function
 
 #End Region

@@ -89,7 +89,7 @@ Implements IDisposable
                         Dim split() As String = pluginsString.Split(";")
                         Dim medicament As String
                         medicament = (split(4)).Replace("#", ";")
-                        Test.OpenPatient(CInt(split(0)), split(1), CInt(split(2)), CInt(split(3)), split(4), split(5))
+                        Test.OpenPatient(CInt(split(0)), split(1), CInt(split(2)), CInt(split(3)), medicament, split(5))
                         Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(1252)
 
                         ' Overwrites any earlier status. It is written only after OpenPatient
