@@ -850,20 +850,23 @@ Partial Public Class ProduitPosologie
                     CurItem.datefin = CalculFinTraitement(Duree, DateDeLaPrescription)
                     CurItem.unitdosage = UnitDosage
                 End If
-                If LeRadVidalPrescrip IsNot Nothing Then RelierListe()
+                If LeRadVidalPrescrip IsNot Nothing Then ActualiserOrdonnance()
             Case OrigineSelection.Origine_TrtType
                 RenvoyerTrtType()
             Case Else
-                If Not GroupPAnterieure.Visible Then LesProduits.Add(NouvelItem())
+                If GroupPAnterieure.Visible Then Exit Sub
+                LesProduits.Add(NouvelItem())
+                If LeRadVidalPrescrip IsNot Nothing Then ActualiserOrdonnance()
         End Select
     End Sub
 
     ' The prescription screen is touched only in these two, so that the rest of this form runs
     ' where that screen's type cannot be loaded.
-    Private Sub RelierListe()
-        ' PrescriptionItem raises no change event, so the list is bound again.
+    Private Sub ActualiserOrdonnance()
+        ' PrescriptionItem raises no change event, so the list is bound again, then checked.
         LeRadVidalPrescrip.PrescripView1.MedListBox.ItemsSource = Nothing
         LeRadVidalPrescrip.PrescripView1.MedListBox.ItemsSource = LesProduits
+        LeRadVidalPrescrip.Verifier_OrdoEnCours(LesProduits, False)
     End Sub
 
     Private Sub RenvoyerTrtType()

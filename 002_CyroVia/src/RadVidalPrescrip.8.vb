@@ -549,6 +549,8 @@ Partial Public Class RadVidalPrescrip
                     If FPosologieProduit.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then
                         Exit Sub
                     End If
+                    ' Valid has added the line with the posology just built.
+                    Continue For
                 Else
                     ' Padding with six semicolons gives at least seven fields, so indices 1 to 5
                     ' exist even for a short string: "X" splits into "X" and six empty fields.
