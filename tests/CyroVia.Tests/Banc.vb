@@ -1,0 +1,50 @@
+''' <summary>
+''' What the tests share: the program's Job in either drug base, opened as the wrapper's InitVidal and
+''' InitBCB open it, and a patient opened as OpenPatient opens one, on fresh copies of the shipped databases.
+''' </summary>
+Friend Module Banc
+
+   Private JobVidal, JobBCB As Job
+
+   ''' <summary>The folder of CyroVia.exe, where the native stand-ins and the data are (out/).</summary>
+   Friend Function Sortie() As String
+      Return Path.GetDirectoryName(GetType(Job).Assembly.Location)
+   End Function
+
+   Friend Function Vidal() As Job
+      Return Ouvrir(BaseHAS.BaseVidalExpert, JobVidal)
+   End Function
+
+   Friend Function BCB() As Job
+      Return Ouvrir(BaseHAS.BaseBCB, JobBCB)
+   End Function
+
+   Private Function Ouvrir(ByVal mode As BaseHAS, ByRef leJob As Job) As Job
+      LaBaseHAS = mode
+      If leJob Is Nothing Then
+         GblShLAP = Nothing
+         InitGblShLAP(mode)
+         leJob = GblShLAP
+      End If
+      GblShLAP = leJob
+      Return leJob
+   End Function
+
+   ''' <summary>
+   ''' Copies the shipped databases into a new folder that the OleDb stand-in reads (OLEDB_DATA), and opens
+   ''' the patient there through the program's LAPWrapper, with the file names that TestMSG sends.
+   ''' </summary>
+   Friend Sub OuvrirPatient(ByVal numpa As Long)
+      Dim dossier As String = Path.Combine(Path.GetTempPath(), "cyrovia-tests", Guid.NewGuid().ToString("N"))
+      Directory.CreateDirectory(dossier)
+      For Each f As String In Directory.GetFiles(Path.Combine(Sortie(), "data"))
+         File.Copy(f, Path.Combine(dossier, Path.GetFileName(f)))
+      Next
+      Environment.SetEnvironmentVariable("OLEDB_DATA", dossier)
+      ConnexionBasePatient = Nothing
+      ConnexionOrdoDb = Nothing
+      ExamDbName = "c:\Program files\Shaman\Examens.mdb"
+      Call New LAPWrapper().OpenPatient(numpa, "991004219", 1, 0, "c:\Program files\Shaman\ordonnance.mdb", "c:\program files\shaman\patients.mdb")
+   End Sub
+
+End Module
