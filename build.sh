@@ -3,11 +3,12 @@
 set -e
 cd "$(dirname "$0")"
 make -s -C stubs/native OUT="$PWD/out"
-[ -f stubs/data/Makefile ] && make -s -C stubs/data OUT="$PWD/out"
+make -s -C stubs/data OUT="$PWD/out"
 for p in 003_DorroRo/src/DorroRo.csproj 001_ShamanLapWrapper/src/ShamanLapWrapper.vbproj 002_CyroVia/src/CyroVia.vbproj tests/*/*.??proj; do
   dotnet build "$p" -nologo -v:q -clp:ErrorsOnly
 done
 if [ "$1" = test ]; then
   runner=$(ls ~/.nuget/packages/xunit.runner.console/*/tools/net472/xunit.console.exe | tail -1)
-  cd out && MONO_IOMAP=all mono "$runner" *.Tests.dll -noshadow -parallel none
+  cd out
+  for t in *.Tests.dll; do MONO_IOMAP=all mono "$runner" "$t" -noshadow -parallel none; done
 fi

@@ -75,18 +75,11 @@ Public Class ProfilPatho
                     Resultat.Rows.Add(R("Code"), R("Libellé CIM10"))
                 Next
             Case ePathoType.allergie
-                If LaBaseHAS = BaseHAS.BaseBCB Then
-                    ' BCB contrôle les allergies sur les codes de substances.
-                    For Each R As DataRow In GblShLAP.GetMoleculeDataSet(Texte).Rows
-                        Resultat.Rows.Add(R("Id"), R("Nom"))
-                    Next
-                Else
-                    ' Lignes "nom;id".
-                    For Each Ligne As String In Split(GblShLAP.GetAllergieList(Texte), vbCrLf)
-                        Dim Champs() As String = Split(Ligne, ";")
-                        If Champs.Length > 1 Then Resultat.Rows.Add(Champs(1), Champs(0))
-                    Next
-                End If
+                ' Les contrôles d'allergie (Verif_Allergies, GetPRODUIT_For_AllergieDataset) portent sur les
+                ' codes de substances, dans les deux bases.
+                For Each R As DataRow In GblShLAP.GetMoleculeDataSet(Texte).Rows
+                    Resultat.Rows.Add(R("Id"), R("Nom"))
+                Next
             Case ePathoType.chronique
                 ' Les contrôles Vidal ajoutent ce code aux identifiants de produits.
                 For Each R As DataRow In GblShLAP.GetMedListDataSet(Texte, "", "", "Nom ASC").Rows

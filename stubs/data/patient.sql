@@ -30,10 +30,10 @@ INSERT INTO ADMIN VALUES (1, 'DUPONT', 'Marie', 'F', '1958-04-12', NULL, 68, 165
 INSERT INTO ADMIN VALUES (2, 'MARTIN', 'Paul', 'M', '1975-09-30', NULL, 82, 178, 95, 90, 0, 1);
 
 INSERT INTO X_PAT_VIDAL (NUMPA, DICO, CODE, LIBELLE) VALUES
-  (1, 10, '2', 'Allergie aux pénicillines'),
+  (1, 10, '5', 'amoxicilline'),
   (1, 11, 'I80', 'Phlébite et thrombophlébite'),
   (1, 11, 'K21', 'Reflux gastro-œsophagien'),
-  (2, 10, '1', 'Allergie à l''aspirine et aux AINS'),
+  (2, 10, '2', 'acide acétylsalicylique'),
   (2, 11, 'M06', 'Autres polyarthrites rhumatoïdes');
 
 -- An earlier prescription of patient 1 (user 1), with its chronic line; ORDOCHRONIQUE is left
