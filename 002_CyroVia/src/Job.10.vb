@@ -50,8 +50,8 @@ Partial Public Class Job
                     End Select
                 Next
 
-                ' Both searches are run only at the CONTRAINDICATIONS severity level.
-                Dim itrs As DorroRo.Domain.InteractionResult = vp.GetService(Of DorroRo.Services.InteractionService)().SearchInteractionCouplesForProductIds(PathoIdList, DorroRo.Domain.InteractionSeverityType.INTERACTIONSEVERITYTYPE_CONTRAINDICATIONS)
+                ' Both searches keep the severe interactions: disadvised associations and contraindications.
+                Dim itrs As DorroRo.Domain.InteractionResult = vp.GetService(Of DorroRo.Services.InteractionService)().SearchInteractionCouplesForProductIds(PathoIdList, DorroRo.Domain.InteractionSeverityType.INTERACTIONSEVERITYTYPE_DISADVISES_ASSOCIATION)
 
                 If Not (itrs Is Nothing) Then
                     ' A Count of zero converts to False, so an empty result adds nothing.
@@ -69,7 +69,7 @@ Partial Public Class Job
                     Call itrs.Dispose()
                 End If
 
-                Dim itrcngs As DorroRo.Domain.InteractionCommonNameGroupResult = vp.GetService(Of DorroRo.Services.InteractionService)().SearchInteractionCouplesForCommonNameGroupIds(ProductIdList, DorroRo.Domain.InteractionSeverityType.INTERACTIONSEVERITYTYPE_CONTRAINDICATIONS)
+                Dim itrcngs As DorroRo.Domain.InteractionCommonNameGroupResult = vp.GetService(Of DorroRo.Services.InteractionService)().SearchInteractionCouplesForCommonNameGroupIds(ProductIdList, DorroRo.Domain.InteractionSeverityType.INTERACTIONSEVERITYTYPE_DISADVISES_ASSOCIATION)
 
                 If Not (itrcngs Is Nothing) Then
                     If itrcngs.InteractionCommonNameGroupCoupleList.Count Then

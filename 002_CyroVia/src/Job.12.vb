@@ -175,7 +175,7 @@ Partial Public Class Job
                                 Dim st As Integer
                                 fichier = CheminLocal() & "\allergies.htm"
                                 st = BCB32.ControleAllergiesHtml_Bcb("", "", "", "", fichier, "")
-                                If st > 0 Then TofWinHAS(0) = "Allergies" & " (" & st.ToString & ")"
+                                If st > 0 Then TofWinHAS(0) = "Allergies" & " (" & st.ToString & ")" Else TofWinHAS(0) = "0"
                             Else
                                 TofWinHAS(i) = "0"
                             End If
@@ -447,7 +447,7 @@ Partial Public Class Job
                                 fichier = CheminLocal() & "\pe.htm"
 
                                 st = BCB32.ContreIndicationsProfil3Html_Bcb("", "", "", "", "", ThePatientBCB.AgeMois, ThePatientBCB.Poids, ThePatientBCB.NbSA, ThePatientBCB.Allaitement, ThePatientBCB.SEXE, fichier, "", "PE")
-                                If st > 0 Then TofWinHAS(4) = "Précautions d'emploi" & "(" & st.ToString & ")"
+                                If st > 0 Then TofWinHAS(4) = "Précautions d'emploi" & "(" & st.ToString & ")" Else TofWinHAS(4) = "0"
                             Else
                                 TofWinHAS(i) = "0"
                             End If
@@ -575,6 +575,7 @@ Partial Public Class Job
                 Select Case DrugSummarizedAlertCouple.SummarizedAlert.InteractionsAlert
                     Case SummarizedInteractionAlert.SUMMARIZEDINTERACTIONALERT_UNKNOWN_ALERT
                     Case SummarizedInteractionAlert.SUMMARIZEDINTERACTIONALERT_NO_ALERT
+                    Case Else
                         varInteractions = "1"
                 End Select
 

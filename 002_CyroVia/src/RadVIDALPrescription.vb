@@ -492,9 +492,9 @@ Partial Public Class RadVidalPrescrip
         If formTrtType.ShowDialog = Windows.Forms.DialogResult.OK Then
             ' Supprimer le TrtType existant !
             libelle = formTrtType.CbIndication.Text
-            ' Existing rows with this label for UserBanqueMed are deleted before inserting, so
-            ' saving again under that label does not add to the old rows.
-            mysql = "DELETE FROM TRTTYPE WHERE LIBELLE ='" & pSQL(libelle) & "' AND [USER]=" & UserBanqueMed.ToString & ";"
+            ' Existing rows with this label for the user the rows are written for are deleted
+            ' before inserting, so saving again under that label does not add to the old rows.
+            mysql = "DELETE FROM TRTTYPE WHERE LIBELLE ='" & pSQL(libelle) & "' AND [USER]=" & If(PosoUsercpt > 0, PosoUsercpt, UserBanqueMed).ToString & ";"
             ConnexionOrdoDb_ExecuteSQL(mysql)
             For idx = 0 To LesProduits.Count - 1
                 theItem = LesProduits(idx)
