@@ -67,7 +67,7 @@ Public Class LAPWrapper
 
 
    Public Sub IDE_Stop()
-      If (IDEProcess) Is Nothing Then Return
+      If (IDEProcess) Is Nothing OrElse IDEProcess.HasExited Then Return
       ' This only asks the main window to close; the process may refuse or keep running.
       IDEProcess.CloseMainWindow()
    End Sub
@@ -102,7 +102,7 @@ Public Class LAPWrapper
    End Sub
 
    Public Sub InitVidal()
-      Me.IDE_Start("CYROVIA", Me.CheminLocal + "\CyroVia.exe", "VIDAL")
+      Me.IDE_Start("CYROVIA", Path.Combine(Me.CheminLocal, "CyroVia.exe"), "VIDAL")
    End Sub
 
    Public Sub CloseJob()
@@ -110,7 +110,7 @@ Public Class LAPWrapper
    End Sub
 
    Public Sub InitBCB()
-      Me.IDE_Start("CYROVIA", Me.CheminLocal + "\CyroVia.exe", "BCB")
+      Me.IDE_Start("CYROVIA", Path.Combine(Me.CheminLocal, "CyroVia.exe"), "BCB")
    End Sub
 
    Public Sub SetPosoUsercpt(ByVal IdCPT As Integer)

@@ -1642,6 +1642,9 @@ HandleError:
             End
         End If
         ShamanMsgClass = New clsWindowMessaging
+        ' Under Mono the window reaches the X server only when messages are next processed: READY
+        ' must not be written before FindWindow can see it.
+        Application.DoEvents()
         ' "READY" is appended to the file only after the messaging object exists.
         Dim MyOutputFile = New StreamWriter(System.Windows.Forms.Application.StartupPath & "\CYROVIA.OUT", True, System.Text.Encoding.GetEncoding(1252))
         Using (MyOutputFile)

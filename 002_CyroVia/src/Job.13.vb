@@ -530,6 +530,14 @@ Public Class LAPWrapper
         GC.WaitForPendingFinalizers()
     End Sub
 
+    Private Sub AfficherPrescription()
+        Gbl_Module.LeRadVidalPrescrip = New RadVidalPrescrip
+        ' ShowDialog blocks until the user closes the form, so the clears and the return
+        ' string below run only after that.
+        Gbl_Module.LeRadVidalPrescrip.ShowDialog()
+        Gbl_Module.LeRadVidalPrescrip.Close()
+    End Sub
+
     Public Function InterfacePrescription(ByVal _ExamDbName As String, ByVal _CurClasseur As String, ByVal _CurModele As Integer) As String
         Gbl_Module.InitGblShLAP(Gbl_Module.LaBaseHAS)
         Gbl_Module.ExamDbName = _ExamDbName
@@ -546,11 +554,12 @@ Public Class LAPWrapper
             ' creates a new form shown modally.
             Gbl_Module.LeRadVidalPrescrip.Show()
         Catch ex As Exception
-            Gbl_Module.LeRadVidalPrescrip = New RadVidalPrescrip
-            ' ShowDialog blocks until the user closes the form, so the clears and the return
-            ' string below run only after that.
-            Gbl_Module.LeRadVidalPrescrip.ShowDialog()
-            Gbl_Module.LeRadVidalPrescrip.Close()
+            ' Under Mono the screen's type does not load (it hosts WPF views), so the method that
+            ' builds it cannot run; the answer below is still returned.
+            Try
+                AfficherPrescription()
+            Catch exType As TypeLoadException
+            End Try
         End Try
         Gbl_Module.LesProduits.Clear()
         Gbl_Module.LesProduitsEnCours.Clear()
@@ -558,7 +567,7 @@ Public Class LAPWrapper
         Dim Generation, NbCollections, IGen As Integer
         ' The counter is reset to 1, so after the first reset the form is rebuilt every 7 launches
         ' (1 to 8).
-        If Gbl_Module.NbLancementPrescription = 8 Then
+        If Gbl_Module.NbLancementPrescription = 8 AndAlso Gbl_Module.LeRadVidalPrescrip IsNot Nothing Then
             Generation = GC.GetGeneration(Gbl_Module.LeRadVidalPrescrip)
             NbCollections = GC.CollectionCount(Generation)
             Gbl_Module.LeRadVidalPrescrip.Dispose()
