@@ -1,5 +1,3 @@
-Imports System.ComponentModel
-Imports System.Data.OleDb
 
 ''' <summary>
 ''' Profil thérapeutique du patient ouvert (Numpa) : pathologies (CIM10), allergies, traitements

@@ -1,5 +1,3 @@
-Imports System.Collections.ObjectModel
-Imports System.Text
 
 Partial Public Class RadVidalPrescrip
     Inherits Telerik.WinControls.UI.RadForm

@@ -3,7 +3,6 @@
 ' clipboard while the program waits in its call. Compiled into CyroVia, it makes My.Computer.Clipboard
 ' resolve to BcbClipboard, which hands the text to and from the engine stand-in (stubs/native/bcb32)
 ' through that library's own SetString_Bcb, GetLenString_Bcb and GetString_Bcb exports.
-Imports System.Runtime.InteropServices
 
 Namespace My
 

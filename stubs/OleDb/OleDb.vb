@@ -5,10 +5,6 @@
 ' data folder: the environment variable OLEDB_DATA, or else the folder "data" beside the program.
 ' For SQLOLEDB the Initial Catalog names the file there (<catalog>.mdb); server and password are
 ' not used. The given SQL is rewritten only where SQLite cannot read it (Translate below).
-Imports System.Data.Common
-Imports System.Globalization
-Imports System.IO
-Imports System.Text.RegularExpressions
 Imports Mono.Data.Sqlite
 
 Namespace Global.System.Data.OleDb

@@ -1,8 +1,6 @@
 ' Stand-in for Telerik WinControls (no registry serves it), over plain WinForms.
 ' Menu items, the drop-down button and the command bar that 002_CyroVia uses.
 
-Imports System.Collections.ObjectModel
-Imports System.Drawing.Drawing2D
 Imports Telerik.WinControls
 Imports Telerik.WinControls.Enumerations
 

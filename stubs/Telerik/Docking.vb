@@ -2,7 +2,6 @@
 ' Split containers and the docking layout that 002_CyroVia uses: split containers share their
 ' length among their children along Orientation, with draggable splitters; tool windows are tab pages.
 
-Imports System.Xml.Linq
 Imports Telerik.WinControls
 Imports Telerik.WinControls.UI.Docking
 

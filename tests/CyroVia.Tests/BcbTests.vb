@@ -1,4 +1,3 @@
-Imports System.Data
 
 ''' <summary>
 ''' The jobs of the second drug base: the program's Job in BCB mode (Banc.BCB()) on the shipped data,

@@ -1,6 +1,3 @@
-Imports System.Data
-Imports System.Reflection
-Imports System.Windows.Forms
 
 ''' <summary>
 ''' The host's databases (issue 8): each job of the data layer on fresh copies of the shipped

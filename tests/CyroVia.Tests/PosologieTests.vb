@@ -1,5 +1,3 @@
-Imports System.Data
-Imports System.Windows.Forms
 
 ''' <summary>
 ''' The posology window (ProduitPosologie) through its own handlers, for the shipped product 301 in the

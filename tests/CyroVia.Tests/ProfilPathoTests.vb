@@ -1,4 +1,3 @@
-Imports System.Data
 
 ''' <summary>
 ''' The therapeutic profile (command 1) through ProfilPatho's own code, on shipped patient 1: what its searches

@@ -1,6 +1,3 @@
-Imports System.Collections.ObjectModel
-Imports System.Data
-Imports System.Windows.Forms
 
 ''' <summary>
 ''' The VIDAL jobs of the program's Job class, on the drug-engine stand-in and its shipped data (dorroro.dat):
