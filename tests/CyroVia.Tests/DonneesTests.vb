@@ -56,6 +56,20 @@ Public Class DonneesTests
       Assert.Equal({"5:10", "I80:11", "K21:11"}, LesPathosDuPatient.Select(Function(P) P.code & ":" & CInt(P.pathotype)).ToArray)
    End Sub
 
+   ''' <summary>SQL Server mode: the DSN's server and base come from the registry (Mono's, shipped in out/registry).</summary>
+   <Fact>
+   Public Sub OpenPatient_ModeSQL_ServeurEtBaseDuDSN()
+      Dim J As Job = Patient(2)
+      Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Path.Combine(Sortie(), "registry"))
+      ConnexionBasePatient = Nothing
+      Try
+         Call New LAPWrapper().OpenPatient(1, "991004219", 1, 1, "DSN=SHAMAN", "c:\program files\shaman\patients.mdb")
+         Assert.Equal({"SRVSHAMAN", "ordonnance", "DUPONT"}, {ServeurSQL, LaBase, J.ThePatient.Nom})
+      Finally
+         ConnexionBasePatient = Nothing
+      End Try
+   End Sub
+
    <Fact>
    Public Sub OpenPatient_PatientInconnu_LeverSurRows0EtGarderLePrecedent()
       Dim J As Job = Patient(2)
