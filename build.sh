@@ -8,7 +8,8 @@ for p in 003_DorroRo/src/DorroRo.csproj 001_ShamanLapWrapper/src/ShamanLapWrappe
   dotnet build "$p" -nologo -v:q -clp:ErrorsOnly
 done
 if [ "$1" = test ]; then
-  runner=$(ls ~/.nuget/packages/xunit.runner.console/*/tools/net472/xunit.console.exe | tail -1)
+  packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
+  runner=$(ls "$packages"/xunit.runner.console/*/tools/net472/xunit.console.exe | tail -1)
   cd out
   for t in *.Tests.dll; do MONO_IOMAP=all mono "$runner" "$t" -noshadow -parallel none; done
 fi
