@@ -1,5 +1,3 @@
-Imports System.Data.OleDb
-
 ''' <summary>
 ''' The personal units of intake (LISTE_COMPRIME of the exam database, read by Lire_COMPRIME), opened
 ''' by ProduitPosologie's "..." beside its forms, which then takes the listed units. Enter in the box
@@ -28,10 +26,7 @@ Public Class FrmComprime
         Dim myProvider As String = "Provider=Microsoft.ACE.OLEDB.12.0;"
         If IntPtr.Size <> 8 Then myProvider = "Provider=Microsoft.Jet.OLEDB.4.0;"
         Dim DBCOEUR As New OleDbConnection(myProvider & "Data Source=" & ExamDbName & ";Jet OLEDB:Database Password=DB_PASSWORD;")
-        Dim Cmd As New OleDbCommand(Sql, DBCOEUR)
-        Cmd.Parameters.AddWithValue("@Libelle", Libelle)
-        DBCOEUR.Open()
-        Cmd.ExecuteNonQuery()
+        ExecuterSQL(DBCOEUR, Sql, Libelle)
         DBCOEUR.Close()
         ChargerUnites()
     End Sub

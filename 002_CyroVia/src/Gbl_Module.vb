@@ -874,6 +874,17 @@ HandleError:
         Adapt.UpdateCommand.CommandText = MySQL
         Adapt.UpdateCommand.ExecuteNonQuery()
     End Sub
+
+    ''' <summary>Runs one statement whose "?" take Valeurs in order, opening the connection if needed.</summary>
+    Public Sub ExecuterSQL(ByVal Connexion As OleDbConnection, ByVal Sql As String, ByVal ParamArray Valeurs() As Object)
+        If Connexion.State <> ConnectionState.Open Then Connexion.Open()
+        Dim Cmd As OleDbCommand = Connexion.CreateCommand
+        Cmd.CommandText = Sql
+        For I As Integer = 0 To Valeurs.Length - 1
+            Cmd.Parameters.AddWithValue("@P" & I.ToString, Valeurs(I))
+        Next
+        Cmd.ExecuteNonQuery()
+    End Sub
     ''' <summary>
     ''' Only the first call creates the connection. Later calls ignore OrdoDbName and return the
     ''' existing connection string.

@@ -921,15 +921,8 @@ Partial Public Class ProduitPosologie
     ''' <summary>Saves the posology in MEDICAMENT for this product and user, where Lire_Posologies reads it.</summary>
     Public Sub EnregistrerPosologie()
         Dim CIP13 As String = CodeProduit()
-        Dim Cmd As New OleDbCommand("INSERT INTO MEDICAMENT (LIB,POSOLOGIE,[BULK],CIP13,CIP,[USER]) VALUES (?,?,?,?,?,?);", ConnexionOrdoDb)
-        Cmd.Parameters.AddWithValue("@LIB", NomProduit)
-        Cmd.Parameters.AddWithValue("@POSOLOGIE", txPosologie.Text)
-        Cmd.Parameters.AddWithValue("@BULK", PosologieBulk())
-        Cmd.Parameters.AddWithValue("@CIP13", CIP13)
-        Cmd.Parameters.AddWithValue("@CIP", GblShLAP.GetProductCIP7_By_CIP13(CIP13))
-        Cmd.Parameters.AddWithValue("@USER", IIf(PosoUsercpt > 0, PosoUsercpt, UserBanqueMed))
-        If ConnexionOrdoDb.State <> ConnectionState.Open Then ConnexionOrdoDb.Open()
-        Cmd.ExecuteNonQuery()
+        ExecuterSQL(ConnexionOrdoDb, "INSERT INTO MEDICAMENT (LIB,POSOLOGIE,[BULK],CIP13,CIP,[USER]) VALUES (?,?,?,?,?,?);", _
+            NomProduit, txPosologie.Text, PosologieBulk(), CIP13, GblShLAP.GetProductCIP7_By_CIP13(CIP13), IIf(PosoUsercpt > 0, PosoUsercpt, UserBanqueMed))
     End Sub
 
     Public Sub BtDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtDelete.Click
@@ -939,10 +932,7 @@ Partial Public Class ProduitPosologie
     End Sub
 
     Public Sub SupprimerPosologie(ByVal Compteur As Integer)
-        Dim Cmd As New OleDbCommand("DELETE FROM MEDICAMENT WHERE COMPTEUR = ?;", ConnexionOrdoDb)
-        Cmd.Parameters.AddWithValue("@COMPTEUR", Compteur)
-        If ConnexionOrdoDb.State <> ConnectionState.Open Then ConnexionOrdoDb.Open()
-        Cmd.ExecuteNonQuery()
+        ExecuterSQL(ConnexionOrdoDb, "DELETE FROM MEDICAMENT WHERE COMPTEUR = ?;", Compteur)
     End Sub
 
     ''' <summary>"Ajouter / Supprimer des formes...": the personal units kept in FrmComprime join the form list.</summary>

@@ -124,12 +124,11 @@ Public Class ProfilPatho
     ''' <summary>Ecrit le profil du patient ouvert, puis le relit. False sans patient.</summary>
     Public Function Enregistrer() As Boolean
         If GblShLAP Is Nothing OrElse ConnexionBasePatient Is Nothing OrElse Numpa <= 0 Then Return False
-        If ConnexionBasePatient.State <> ConnectionState.Open Then ConnexionBasePatient.Open()
         For Each P As PathoItem In Supprimes
             If P.pathotype = ePathoType.etatphysio Then
                 Modifier_Admin(P.code, False)
             Else
-                Executer("DELETE FROM X_PAT_VIDAL WHERE COMPTEUR = ? AND NUMPA = ?;", P.compteur, Numpa)
+                ExecuterSQL(ConnexionBasePatient, "DELETE FROM X_PAT_VIDAL WHERE COMPTEUR = ? AND NUMPA = ?;", P.compteur, Numpa)
             End If
         Next
         For Each P As PathoItem In LesPathos
@@ -137,13 +136,13 @@ Public Class ProfilPatho
                 If P.pathotype = ePathoType.etatphysio Then
                     Modifier_Admin(P.code, True)
                 Else
-                    Executer("INSERT INTO X_PAT_VIDAL (NUMPA, DICO, CODE, LIBELLE) VALUES (?, ?, ?, ?);", Numpa, CInt(P.pathotype), P.code, P.libelle)
+                    ExecuterSQL(ConnexionBasePatient, "INSERT INTO X_PAT_VIDAL (NUMPA, DICO, CODE, LIBELLE) VALUES (?, ?, ?, ?);", Numpa, CInt(P.pathotype), P.code, P.libelle)
                 End If
             End If
         Next
         With GblShLAP.ThePatient
-            If VuePatient.Poids <> .Poids Or VuePatient.Taille <> .Taille Then Executer("UPDATE ADMIN SET POIDS = ?, TAILLE = ? WHERE NUMPA = ?;", VuePatient.Poids, VuePatient.Taille, Numpa)
-            If VuePatient.Hepatic <> Math.Max(0, CInt(.hepatic)) Then Executer("UPDATE ADMIN SET HEPATIQUE = ? WHERE NUMPA = ?;", CInt(VuePatient.Hepatic), Numpa)
+            If VuePatient.Poids <> .Poids Or VuePatient.Taille <> .Taille Then ExecuterSQL(ConnexionBasePatient, "UPDATE ADMIN SET POIDS = ?, TAILLE = ? WHERE NUMPA = ?;", VuePatient.Poids, VuePatient.Taille, Numpa)
+            If VuePatient.Hepatic <> Math.Max(0, CInt(.hepatic)) Then ExecuterSQL(ConnexionBasePatient, "UPDATE ADMIN SET HEPATIQUE = ? WHERE NUMPA = ?;", CInt(VuePatient.Hepatic), Numpa)
         End With
         Lire_Patient()
         Charger()
@@ -154,20 +153,10 @@ Public Class ProfilPatho
     Private Sub Modifier_Admin(ByVal Code As String, ByVal Present As Boolean)
         Select Case Strings.Left(Code, 3)
             Case "DDR"
-                Executer("UPDATE ADMIN SET DDR = ? WHERE NUMPA = ?;", If(Present, CObj(CDate(Mid(Code, 5))), DBNull.Value), Numpa)
+                ExecuterSQL(ConnexionBasePatient, "UPDATE ADMIN SET DDR = ? WHERE NUMPA = ?;", If(Present, CObj(CDate(Mid(Code, 5))), DBNull.Value), Numpa)
             Case "LAI"
-                Executer("UPDATE ADMIN SET ALLAITEMENT = ? WHERE NUMPA = ?;", If(Present, 1, 0), Numpa)
+                ExecuterSQL(ConnexionBasePatient, "UPDATE ADMIN SET ALLAITEMENT = ? WHERE NUMPA = ?;", If(Present, 1, 0), Numpa)
         End Select
-    End Sub
-
-    Private Sub Executer(ByVal Sql As String, ByVal ParamArray Valeurs() As Object)
-        Dim Cmd As OleDbCommand = ConnexionBasePatient.CreateCommand
-        Dim I As Integer
-        Cmd.CommandText = Sql
-        For I = 0 To Valeurs.Length - 1
-            Cmd.Parameters.AddWithValue("@P" & I.ToString, Valeurs(I))
-        Next
-        Cmd.ExecuteNonQuery()
     End Sub
 
     Private Sub BtRechercher_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtRechercher.Click
