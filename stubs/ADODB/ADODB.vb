@@ -1,6 +1,7 @@
 ' Stand-in for ADODB (Microsoft ActiveX Data Objects, a COM library), which cannot be had here: no COM.
 ' Only SqlJob*.vb use it, and nothing in the program reaches SqlJob; this is the compile surface of what
-' SqlJob calls, and every call says that ADODB is not available.
+' SqlJob calls: opening, executing, reading fields and writing say that ADODB is not available; EOF is
+' True, and MoveNext, MoveFirst and Close do nothing.
 Namespace Global.ADODB
 
     Public Enum SchemaEnum

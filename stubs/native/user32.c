@@ -1,7 +1,8 @@
 /* Stand-in for Windows' user32.dll, used because user32 does not exist under Mono on Linux.
- * Only what the project calls: RegisterWindowMessageA, FindWindowA, PostMessageA, MessageBoxA/W.
- * Window messages go through the X server on $DISPLAY as the ClientMessage that Mono's X11 driver
- * dispatches to a NativeWindow's WndProc (see shared/notes/ipc.md). */
+ * Only what the project calls: RegisterWindowMessageA, FindWindowA, PostMessageA.
+ * Window messages go through the X server on $DISPLAY: PostMessageA sends a ClientMessage of type
+ * _SWF_PostMessageAtom carrying hwnd, msg, wParam and lParam, which Mono's X11 driver dispatches to the
+ * WndProc of the NativeWindow whose Handle is that window (the first child of the titled window). */
 #include <X11/Xlib.h>
 #include <X11/Xutil.h>
 #include <stdint.h>
@@ -93,37 +94,4 @@ API intptr_t PostMessageA(intptr_t hwnd, uint32_t msg, int32_t wParam, int32_t l
     XSetErrorHandler(old);
     XCloseDisplay(d);
     return ok && !xerr;
-}
-
-/* No one to click here: caption and text go to stderr and the default button's id is returned. */
-static int box(const char *text, const char *caption, uint32_t type)
-{
-    static const int def[7][3] = {{1, 1, 1}, {1, 2, 2}, {3, 4, 5}, {6, 7, 2}, {6, 7, 7}, {4, 2, 2}, {2, 10, 11}};
-    unsigned t = type & 0xF, b = (type >> 8) & 0xF;
-    fprintf(stderr, "[MessageBox] %s: %s\n", caption ? caption : "", text ? text : "");
-    return t < 7 && b < 3 ? def[t][b] : 1;
-}
-
-API int MessageBoxA(intptr_t hwnd, const char *text, const char *caption, uint32_t type)
-{
-    (void)hwnd;
-    return box(text, caption, type);
-}
-
-static char *utf8(const uint16_t *s, char *o, size_t cap)
-{
-    size_t n = 0;
-    for (; s && *s && n + 4 < cap; s++)
-        if (*s < 0x80) o[n++] = *s;
-        else if (*s < 0x800) o[n++] = 0xC0 | *s >> 6, o[n++] = 0x80 | (*s & 0x3F);
-        else o[n++] = 0xE0 | *s >> 12, o[n++] = 0x80 | (*s >> 6 & 0x3F), o[n++] = 0x80 | (*s & 0x3F);
-    o[n] = 0;
-    return o;
-}
-
-API int MessageBoxW(intptr_t hwnd, const uint16_t *text, const uint16_t *caption, uint32_t type)
-{
-    char t[4096], c[1024];
-    (void)hwnd;
-    return box(text ? utf8(text, t, sizeof t) : NULL, caption ? utf8(caption, c, sizeof c) : NULL, type);
 }
