@@ -579,7 +579,7 @@ Partial Public Class Job
                 vtn.Tag = "ROOT"
 
                 Dim retcodeBCB As Integer = 0
-                retcodeBCB = BCB32.RechercheClasseATC_Bcb("", "", 0)
+                retcodeBCB = BCB32.RechercheClasse_Bcb("", "", 0)
                 ' Unlike the other BCB searches, a return code of 0 is treated here as no result.
                 If retcodeBCB > 0 Then
 

@@ -14,11 +14,11 @@ Public Class BcbTests
    End Function
 
    ''' <summary>A prescription line as the program adds one in BCB mode: product chosen by its CIP13, posology picked.</summary>
-   Private Sub Prescrire(ByVal CIP13 As String, ByVal Nom As String)
+   Private Sub Prescrire(ByVal CIP13 As String, ByVal Nom As String, Optional ByVal Nombre As Integer = 1)
       ProductID = 0
       BCBCIP13 = CIP13
       NomProduit = Nom
-      Call New RadVidalPrescrip.PosologieSelect("1 comprimé matin et soir", "1;10100000;000;J10;;", CIP13, Today).OnClick()
+      Call New RadVidalPrescrip.PosologieSelect(Nombre & " comprimé matin et soir", Nombre & ";10100000;000;J10;;", CIP13, Today).OnClick()
    End Sub
 
    <Fact>
@@ -63,6 +63,10 @@ Public Class BcbTests
       Assert.Equal("N02A", Classes.Rows(0)("Code"))
       Assert.Equal({Morphal, Codalgix}, Ids(J.GetMedListDataSet("", Classes.Rows(0)("Id"), "ATC", "")))
       Assert.Equal({Morphal, Codalgix}, Ids(J.GetMedListDataSet("", "N2B", "EPHMRA", "")))
+      Dim Arbre As New TreeView
+      J.GetEPHMRAArbre(Arbre)
+      Assert.Equal({"A : GASTRO-ENTÉROLOGIE", "B : HÉMATOLOGIE", "H : MÉTABOLISME", "J : INFECTIOLOGIE", "M : RHUMATOLOGIE", "N : NEUROLOGIE"},
+                   Arbre.Nodes("ROOT").Nodes.Cast(Of TreeNode).Select(Function(N) N.Text).ToArray)
    End Sub
 
    <Fact>
@@ -81,7 +85,7 @@ Public Class BcbTests
       Assert.Equal("LABORATOIRES ALPHA", J.GetProductCOMPANY(0, Ibufen))
       Assert.Equal({"IBUPROFENE/AP", "LACTOSE/EE"}, J.GetProductComposition(0, Ibufen).Select(Function(D) CStr(D.rubrique & "/" & D.valeur)).ToArray)
       Assert.Equal("OK;0;0;1;R;0;;", J.GetProductIDIcons(0, Ibufen))
-      Assert.Equal("mg;2;", J.GetProductUnits(0, True, Ibufen))
+      Assert.Equal("comprimé;1;", J.GetProductUnits(0, True, Ibufen))
       Dim Page As String = J.GetProductMonographie(0, Ibufen).Replace("\", "/")
       Assert.Equal(Path.Combine(Sortie(), "monographie.htm"), Page)
       Assert.Contains("IBUFEN 400 mg cp pellic", File.ReadAllText(Page))
@@ -101,7 +105,7 @@ Public Class BcbTests
    End Sub
 
    ''' <summary>
-   ''' Warfarin with aspirin, paracetamol twice, ceftriaxone with calcium, for patient 2 (allergy code 2,
+   ''' Warfarin (4 tablets a day, at most 2) with aspirin, paracetamol twice, ceftriaxone with calcium, for patient 2 (allergy code 2,
    ''' aspirin; moderate hepatic insufficiency) or patient 1 (neither).
    ''' </summary>
    Private Function Ordonnance(ByVal Patient As Integer) As Job
@@ -112,7 +116,7 @@ Public Class BcbTests
       LesProduitsEnCours.Clear()
       lesAlertes.Clear()
       DateDeLaPrescription = Today
-      Prescrire(Coumadex, "COUMADEX 5 mg cp séc")
+      Prescrire(Coumadex, "COUMADEX 5 mg cp séc", 2)
       Prescrire(Aspirix, "ASPIRIX 500 mg cp")
       Prescrire(Paralgix, "PARALGIX 500 mg cp")
       Prescrire(Codalgix, "CODALGIX 500 mg/30 mg cp")
@@ -133,17 +137,20 @@ Public Class BcbTests
       Assert.Equal("", J.VerifCI_Or_Precaution(LesProduits, LesPathosDuPatient, "PE"))
       Assert.StartsWith("* PARALGIX 500 mg cp et CODALGIX 500 mg/30 mg cp (PARACETAMOL)", J.Verif_Redondance(LesProduits, LesPathosDuPatient))
       Assert.StartsWith("* CEFTRIAX 1 g pdre sol inj et CALCIGLU 10 % sol inj (CEFTRIAXONE - GLUCONATE DE CALCIUM)", J.Verif_BCBPhysico(LesProduits, LesPathosDuPatient))
+      Assert.Contains("* COUMADEX 5 mg cp séc</i></b>" & vbCrLf & vbTab & "Dose journalière supérieure à la dose maximale de 2 comprimé par jour", J.Verif_AlertePosologieAndSurveillance(LesProduits, LesPathosDuPatient))
    End Sub
 
    ''' <summary>With and without an allergy or contraindication: a check that finds nothing gives "0", its button disabled.</summary>
    <Theory>
-   <InlineData(2, "Allergies (1);Intéractions (3);Contre-Indications (2);Posologies (1);0;Redondance (1);Incompatibilités physico-chimique (1)")>
-   <InlineData(1, "0;Intéractions (3);0;Posologies (1);0;Redondance (1);Incompatibilités physico-chimique (1)")>
+   <InlineData(2, "Allergies (1);Intéractions (3);Contre-Indications (2);Posologies (2);0;Redondance (1);Incompatibilités physico-chimique (1)")>
+   <InlineData(1, "0;Intéractions (3);0;Posologies (2);0;Redondance (1);Incompatibilités physico-chimique (1)")>
    Public Sub AlertesHTML_PagesDeFormBCB(ByVal Patient As Integer, ByVal Attendus As String)
       Dim J As Job = Ordonnance(Patient)
       Assert.Equal(Attendus & ";;;", J.Verif_AlerteHTML(LesProduits, LesPathosDuPatient, "1;1;1;1;1;1;1;;;"))
       Assert.Contains("<b>COUMADEX 5 mg cp séc</b> et <b>ASPIRIX 500 mg cp</b>", File.ReadAllText(Path.Combine(Sortie(), "interactions.htm")))
-      Assert.Contains("<strong>CODALGIX 500 mg/30 mg cp</strong><BR>Durée de traitement supérieure", File.ReadAllText(Path.Combine(Sortie(), "posologies.htm")))
+      Dim Posologies As String = File.ReadAllText(Path.Combine(Sortie(), "posologies.htm"))
+      Assert.Contains("<strong>CODALGIX 500 mg/30 mg cp</strong><BR>Durée de traitement supérieure", Posologies)
+      Assert.Contains("<strong>COUMADEX 5 mg cp séc</strong><BR>Dose journalière supérieure", Posologies)
    End Sub
 
 End Class
