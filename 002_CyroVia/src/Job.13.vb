@@ -98,7 +98,7 @@ Partial Public Class Job
                 ' interaction check below passes a different set.
                 Dim LstVerifiedAlerts As New List(Of DorroRo.Domain.AlertType)
                 LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_ALLERGY)
-                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_POSOLOGY)
+                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_SIDE_EFFECT)
                 LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_DRUG_INTERACTION)
                 LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_PRECAUTION)
                 LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_WARNING)
@@ -327,7 +327,7 @@ Partial Public Class Job
                 ' and leaves out DRUG_INTERACTION.
                 Dim LstVerifiedAlerts As New List(Of DorroRo.Domain.AlertType)
                 LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_ALLERGY)
-                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_POSOLOGY)
+                LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_SIDE_EFFECT)
                 LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_SURVEILLANCE)
                 LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_PRECAUTION)
                 LstVerifiedAlerts.Add(DorroRo.Domain.AlertType.ALERTTYPE_WARNING)
@@ -550,6 +550,7 @@ Public Class LAPWrapper
         Try
             Gbl_Module.LesProduits.Clear()
             Gbl_Module.LesProduitsEnCours.Clear()
+            Gbl_Module.Poser_LesProduitsEnCours(Gbl_Module.DateDeLaPrescription)
             ' Once the form has been disposed and set to Nothing below, Show throws and the Catch
             ' creates a new form shown modally.
             Gbl_Module.LeRadVidalPrescrip.Show()

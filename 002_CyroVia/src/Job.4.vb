@@ -71,6 +71,7 @@ Partial Public Class Job
 
                             TypeList = New List(Of ProductType)()
                             For i = 1 To FiltreProduit.Length()
+                                If Mid(FiltreProduit, i, 1) <> "1" Then Continue For
                                 Select Case i
                                     Case 1
                                         TypeList.Add(ProductType.PRODUCTTYPE_DALVEREX)

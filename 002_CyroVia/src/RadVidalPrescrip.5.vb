@@ -74,7 +74,7 @@ Partial Public Class RadVidalPrescrip
         For i = 0 To dta.Rows.Count - 1
             DataGridMedList.DataSource = dta
             DataGridMedList.Update()
-            txtgen = dta.Rows(i).Item("GenRef").ToString
+            txtgen = dta.DefaultView(i).Item("GenRef").ToString
             Select Case txtgen
                 Case "G"
                     DataGridMedList.Item(6, i).Value = My.Resources.ResourceLAP.Generique
@@ -148,6 +148,7 @@ Partial Public Class RadVidalPrescrip
         Dim posotexte As String
         Dim i As Integer
         Dim FromDCI As Integer = 0
+        Dim IdProduit As Integer
         Dim chronique As Integer
 
         Dim posol As String
@@ -219,15 +220,17 @@ Partial Public Class RadVidalPrescrip
                 Ald = CInt(dr.Item("ALD"))
 
                 If FromDCI Then
-                    dci = Gbl_Module.GblShLAP.GetDCIUnits(CInt(cip13.Replace("DCI", "")), False)
+                    IdProduit = CInt(cip13.Replace("DCI", ""))
+                    dci = Gbl_Module.GblShLAP.GetDCIUnits(IdProduit, False)
                     ' DCI lines have no product icons. Splitting this string still gives six
                     ' fields ("", "0", "0", "", "", ""), so Icones(0) to Icones(5) below
                     ' always exist.
                     icons = ";0;0;;;"
                     originepres = "D"
                 Else
-                    dci = Gbl_Module.GblShLAP.GetProductUnits(Gbl_Module.ProductID, False, cip13)
-                    icons = Gbl_Module.GblShLAP.GetProductIDIcons(Gbl_Module.ProductID, cip13)
+                    IdProduit = Gbl_Module.GblShLAP.GetProductId(cip13)
+                    dci = Gbl_Module.GblShLAP.GetProductUnits(IdProduit, False, cip13)
+                    icons = Gbl_Module.GblShLAP.GetProductIDIcons(IdProduit, cip13)
                     originepres = "P"
                 End If
 
@@ -276,7 +279,7 @@ Partial Public Class RadVidalPrescrip
 
                 Dim enddate As Date = Gbl_Module.CalculFinTraitement(Gbl_Module.Duree, Today)
 
-                dci = Gbl_Module.GblShLAP.GetProductFoodInteractions(Gbl_Module.ProductID, False, cip13)
+                dci = Gbl_Module.GblShLAP.GetProductFoodInteractions(IdProduit, FromDCI, cip13)
 
                 ' foodinteraction was read from INDICATION but is replaced here by a flag. It
                 ' becomes "1" when the product returns any food interaction text, and "0"
@@ -285,7 +288,7 @@ Partial Public Class RadVidalPrescrip
 
                 If dci <> "" Then foodinteraction = "1"
 
-                Gbl_Module.LesProduits.Add(New PrescriptionItem(med, posotexte, Icones(0), Icones(1), Icones(2), Icones(3), Icones(4), Icones(5), LesIndic, Gbl_Module.ProductID, 0, Gbl_Module.UnitID, aductotal, bulk, enddate, originepres, foodinteraction, chronique, Gbl_Module.UnitDosage, Ald, cip13))
+                Gbl_Module.LesProduits.Add(New PrescriptionItem(med, posotexte, Icones(0), Icones(1), Icones(2), Icones(3), Icones(4), Icones(5), LesIndic, IdProduit, 0, Gbl_Module.UnitID, aductotal, bulk, enddate, originepres, foodinteraction, chronique, Gbl_Module.UnitDosage, Ald, cip13))
                 Gbl_Module.ToRecall = 1
             Next
 

@@ -1,3 +1,4 @@
+<Assembly: TestFramework("CyroVia.Tests.CadreDeTest", "CyroVia.Tests")>
 ''' <summary>
 ''' What the tests share: the program's Job in either drug base, opened as the wrapper's InitVidal and
 ''' InitBCB open it, and a patient opened as OpenPatient opens one, on fresh copies of the shipped databases.
@@ -48,3 +49,18 @@ Friend Module Banc
    End Sub
 
 End Module
+
+''' <summary>
+''' xunit's own test framework, started before any test: from then on this assembly stands in for the WPF assemblies
+''' that Mono lacks (Wpf.vb), so that no test can load the prescription screen before (a failed load stays failed).
+''' </summary>
+Public Class CadreDeTest
+   Inherits Xunit.Sdk.XunitTestFramework
+
+   Public Sub New(ByVal Messages As Xunit.Abstractions.IMessageSink)
+      MyBase.New(Messages)
+      AddHandler AppDomain.CurrentDomain.AssemblyResolve,
+         Function(s, e) If({"PresentationCore", "PresentationFramework", "WindowsFormsIntegration"}.Contains(New AssemblyName(e.Name).Name), GetType(Banc).Assembly, Nothing)
+   End Sub
+
+End Class

@@ -74,8 +74,8 @@ Public Class PosologieTests
       End Using
    End Sub
 
-   ' No prescription screen here (under Mono, RadVidalPrescrip cannot be created: WindowsFormsIntegration
-   ' is missing), so LeRadVidalPrescrip is Nothing and Valid skips the list refresh and Verifier_OrdoEnCours.
+   ' No prescription screen is open here, so LeRadVidalPrescrip is Nothing and Valid skips the list refresh and
+   ' Verifier_OrdoEnCours.
    <Fact>
    Sub ValiderDepuisRecherche()
       Using f = Ouvrir()

@@ -11,13 +11,13 @@ Public Class VidalTests
 
    ''' <summary>
    ''' The first pack that a name search finds, prescribed as the prescription screen adds it: the grid's
-   ''' Nom and Id, a "P" line, one unit a day for a month, the CIP13 of the product.
+   ''' Nom and Id, a "P" line, one unit a day (or Dose) for a month, the CIP13 of the product.
    ''' </summary>
-   Private Shared Function Ligne(ByVal Recherche As String) As PrescriptionItem
+   Private Shared Function Ligne(ByVal Recherche As String, Optional ByVal Dose As Single = 1) As PrescriptionItem
       Dim j As Job = Vidal()
       Dim r As DataRow = j.GetMedListDataSet(Recherche, "", "", "").Rows(0)
       Dim id As Integer = CInt(r("Id"))
-      Return New PrescriptionItem(CStr(r("Nom")), "1 comprimé le matin pendant 1 mois", "", "", "", "", "", "", "", id, 0, 1, 1,
+      Return New PrescriptionItem(CStr(r("Nom")), "1 comprimé le matin pendant 1 mois", "", "", "", "", "", "", "", id, 0, 1, Dose,
                                   "1;10000000;000;0010;", Today.AddMonths(1), "P", "0", 0, "", 0, j.GetProductCIP13(id, ""))
    End Function
 
@@ -27,11 +27,20 @@ Public Class VidalTests
    End Sub
 
    <Fact>
-   Sub RechercheParNom_TrouveLesBoitesOuRien()
+   Sub RechercheParNom_TrouveLesBoitesDesTypesCochesOuRien()
       Dim j As Job = Vidal()
       Assert.Equal("PARACÉTAMOL EXEMPLE 500 mg cp, boîte de 16|PARACÉTAMOL EXEMPLE 1 g cp, boîte de 8|PARACÉTAMOL DÉMO 500 mg cp, boîte de 16|PARACÉTAMOL DÉMO 500 mg cp, boîte de 100",
                    Noms(j.GetMedListDataSet("parac", "", "", "")))
       Assert.Equal(0, j.GetMedListDataSet("introuvable", "", "", "").Rows.Count)
+      ' FiltreVidal's product types: a type is searched only where its flag is "1" (all boxes are medicines).
+      Try
+         FiltreProduit = "01000000"
+         Assert.Equal(0, j.GetMedListDataSet("parac", "", "", "").Rows.Count)
+         FiltreProduit = "11000000"
+         Assert.Equal(4, j.GetMedListDataSet("parac", "", "", "").Rows.Count)
+      Finally
+         FiltreProduit = "10000000"
+      End Try
    End Sub
 
    <Fact>
@@ -120,18 +129,20 @@ Public Class VidalTests
    End Sub
 
    ''' <summary>
-   ''' What Verifier_OrdoEnCours runs for aspirin and warfarin (issue 5): the interactions rubric names
-   ''' both, the summary flags raise the interactions flag, the cost counts both lines.
+   ''' What Verifier_OrdoEnCours runs for aspirin, warfarin and paracetamol at 10 tablets a day (at most 8): the
+   ''' interactions rubric names aspirin and warfarin, the summary flags raise the interactions flag, the cost counts
+   ''' the lines, the posology rubric names paracetamol.
    ''' </summary>
    <Fact>
-   Sub VerificationOrdonnance_AspirineEtWarfarine()
+   Sub VerificationOrdonnance_AspirineWarfarineEtParacetamolEnExces()
+      Dim j As Job = Vidal()
       OuvrirPatient(2) : Lire_LesPathosDuPatient()
       LesProduitsEnCours.Clear()
-      Dim j As Job = Vidal()
-      Dim P As New Collection(Of PrescriptionItem) From {Ligne("acide acétyl"), Ligne("warfarine")}
+      Dim P As New Collection(Of PrescriptionItem) From {Ligne("acide acétyl"), Ligne("warfarine"), Ligne("parac", 10)}
       Assert.Contains("* ACIDE ACÉTYLSALICYLIQUE EXEMPLE 500 mg cp et WARFARINE EXEMPLE 5 mg cp sécable", CheckInteractionPrescrip(P, True))
       Assert.Equal("1", j.Verif_Alertes2Flag(P, LesPathosDuPatient).Split(";"c)(1))
-      Assert.StartsWith("Nb lignes évaluées : 2/", j.Verif_Cout(P))
+      Assert.StartsWith("Nb lignes évaluées : 3/", j.Verif_Cout(P))
+      Assert.Contains("* PARACÉTAMOL EXEMPLE 500 mg cp</i></b>" & vbCrLf & " ! Posologie", j.Verif_AlertePosologieAndSurveillance(P, LesPathosDuPatient))
    End Sub
 
    ''' <summary>Between the products and between their common names, only the interacting pair, with its risk.</summary>
