@@ -32,6 +32,17 @@ Friend Module Banc
    End Function
 
    ''' <summary>
+   ''' A prescription line as the screen adds one (PosologieSelect): the product picked (its id in VIDAL mode, 0 in BCB
+   ''' mode where the CIP13 names it), Nombre tablets morning and evening for ten days.
+   ''' </summary>
+   Friend Sub Prescrire(ByVal CIP13 As String, ByVal Nom As String, Optional ByVal Nombre As Integer = 1, Optional ByVal ProduitId As Integer = 0)
+      ProductID = ProduitId
+      BCBCIP13 = CIP13
+      NomProduit = Nom
+      Call New RadVidalPrescrip.PosologieSelect(Nombre & " comprimé matin et soir", Nombre & ";10100000;000;J10;;", CIP13, Today).OnClick()
+   End Sub
+
+   ''' <summary>
    ''' Copies the shipped databases into a new folder that the OleDb stand-in reads (OLEDB_DATA), and opens
    ''' the patient there through the program's LAPWrapper, with the file names that TestMSG sends.
    ''' </summary>

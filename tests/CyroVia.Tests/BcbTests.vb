@@ -13,14 +13,6 @@ Public Class BcbTests
       Return Table.Rows.Cast(Of DataRow).Select(Function(R) CStr(R("Id"))).OrderBy(Function(S) S).ToArray
    End Function
 
-   ''' <summary>A prescription line as the program adds one in BCB mode: product chosen by its CIP13, posology picked.</summary>
-   Private Sub Prescrire(ByVal CIP13 As String, ByVal Nom As String, Optional ByVal Nombre As Integer = 1)
-      ProductID = 0
-      BCBCIP13 = CIP13
-      NomProduit = Nom
-      Call New RadVidalPrescrip.PosologieSelect(Nombre & " comprimé matin et soir", Nombre & ";10100000;000;J10;;", CIP13, Today).OnClick()
-   End Sub
-
    <Fact>
    Public Sub Demarrage_OuvreLaBaseEtLitLesMoments()
       Dim J As Job = Banc.BCB()

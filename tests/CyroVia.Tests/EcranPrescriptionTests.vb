@@ -26,12 +26,6 @@ Public Class EcranPrescriptionTests
       End Using
    End Sub
 
-   ''' <summary>A line picked in the screen's search: product, its pack, posology chosen (PosologieSelect).</summary>
-   Private Shared Sub Prescrire(ByVal Id As Integer, ByVal CIP13 As String)
-      ProductID = Id : BCBCIP13 = "" : NomProduit = GblShLAP.GetProductName(Id)
-      Call New RadVidalPrescrip.PosologieSelect("1 comprimé le matin pendant 10 jours", "1;10000000;000;J10;;", CIP13, Today).OnClick()
-   End Sub
-
    ''' <summary>The screen as command 2 shows it, keeping the current treatments it is shown with; its own loading is not run.</summary>
    Private Class EcranMontre
       Inherits RadVidalPrescrip
@@ -59,7 +53,7 @@ Public Class EcranPrescriptionTests
       For Each P As PrescriptionItem In Ecran.EnCours
          LesProduitsEnCours.Add(P)
       Next
-      Prescrire(201, Aspirine)
+      Prescrire(Aspirine, GblShLAP.GetProductName(201), ProduitId:=201)
       Assert.Contains("WARFARINE EXEMPLE 5 mg cp sécable", CheckInteractionPrescrip(LesProduits, True))
    End Sub
 
@@ -72,7 +66,7 @@ Public Class EcranPrescriptionTests
       Dim J As Job = Vidal()
       OuvrirPatient(1) : Lire_LesPathosDuPatient()
       LesProduits.Clear()
-      Prescrire(501, Amoxicilline)
+      Prescrire(Amoxicilline, GblShLAP.GetProductName(501), ProduitId:=501)
       Poser_LesProduits(Today, False, False)
       LesProduits.Clear()
       ProductID = 0
