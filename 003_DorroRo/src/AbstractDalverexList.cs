@@ -47,7 +47,7 @@ namespace DorroRo
         {
             get
             {
-                // The native call returns an item handle, or for StringList a character value, and
+                // The native call returns an item handle, or for StringList a pointer to its text, and
                 // GetInstance turns it into T. The index is passed on unchecked.
                 return GetInstance(GetItemFunction(_pointer, index));
 	        }

@@ -29,7 +29,7 @@ namespace DorroRo.Domain
 
 		/// <summary>
 		/// Each item the native list returns is the code of a DoseUnit value, so it is only
-		/// converted, as StringList does.
+		/// converted.
 		/// </summary>
 		internal override DoseUnit GetInstance(int value)
 		{

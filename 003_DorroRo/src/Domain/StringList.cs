@@ -1,4 +1,3 @@
-using System.ComponentModel;
 using System.Runtime.InteropServices;
 
 namespace DorroRo.Domain
@@ -37,9 +36,8 @@ namespace DorroRo.Domain
         /// <returns>valeur convertie.</returns>
         internal override string GetInstance(int value)
         {
-            // Each item value is turned into a string by a CharConverter, one item at a time.
-            CharConverter cc = new CharConverter();
-            return cc.ConvertToString(value);
+            // Each item value is a native string pointer, read as a string one item at a time.
+            return Marshal.PtrToStringAnsi(new System.IntPtr(value));
         }
     }
 }
