@@ -30,7 +30,7 @@ namespace DorroRo.Domain
 		/// </summary>
 		public Warning Warning
 		{
-			// Each read creates a new Warning wrapper, and that wrapper has its own finalizer.
+			// Each read creates a new Warning wrapper. The couple owns the contained warning, so the wrapper's finalizer is suppressed.
 			get
 			{
 				int pointer = WarningCommentCouple_getWarning(_pointer);
@@ -38,7 +38,11 @@ namespace DorroRo.Domain
 				// A handle of 0 means the couple has no warning, and null is returned instead of a
 				// wrapper over 0.
 				if (pointer != 0)
-					return new Warning(pointer);
+				{
+					Warning warning = new Warning(pointer);
+					GC.SuppressFinalize(warning);
+					return warning;
+				}
 				else
 					return null;
 			}
