@@ -47,8 +47,10 @@ namespace DorroRo.Domain
 		/// <param name="value">Pointeur vers l'instance à encapsuler dans la classe.</param>
 		internal override WarningCommentCouple GetInstance(int value)
 		{
-			// A new wrapper is created on every access, and it finalizes on its own.
-			return new WarningCommentCouple(value);
+			// A new wrapper is created on every access; the list owns the item, so the wrapper does not finalize it.
+			WarningCommentCouple instance = new WarningCommentCouple(value);
+			System.GC.SuppressFinalize(instance);
+			return instance;
 		}
 
 		/// <summary>
