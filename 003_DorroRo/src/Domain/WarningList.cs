@@ -1,3 +1,4 @@
+using System;
 using System.Runtime.InteropServices;
 
 namespace DorroRo.Domain
@@ -50,8 +51,11 @@ namespace DorroRo.Domain
 		internal override Warning GetInstance(int value)
 		{
 			// Each call wraps the handle in a new Warning, so two reads of the same index give two
-			// distinct managed objects over one native item.
-			return new Warning(value);
+			// distinct managed objects over one native item. The list owns the native item and
+			// destroys it on release, so the wrapper does not release it when finalized.
+			Warning instance = new Warning(value);
+			GC.SuppressFinalize(instance);
+			return instance;
 		}
 
 		/// <summary>
