@@ -13,7 +13,7 @@ namespace DorroRo
 	{
 		/// <summary>
 		/// Cache of initialised product lines shared by the whole process, one per ProductLineID;
-		/// GetProduct locks on it.
+		/// GetProduct and Dispose lock on it.
 		/// </summary>
 		private static IDictionary<ProductLineID, ProductLine> products = new Dictionary<ProductLineID, ProductLine>();
 		private int hdorroro;
@@ -102,7 +102,10 @@ namespace DorroRo
         {
             // This only removes the line from the cache; the native instance and library are freed
             // by the finalizer once nothing else references the object.
-            products.Remove(pid);
+            lock (products)
+            {
+                products.Remove(pid);
+            }
         }
 
         /// <summary>
@@ -146,8 +149,8 @@ namespace DorroRo
             int argc = 0;
 
              
-            // The lock makes sure only one thread loads and initialises a given product line; the
-            // cache read that follows the lock happens outside it.
+            // The lock makes sure only one thread loads and initialises a given product line, and
+            // that the cached instance is read before Dispose can remove it.
             lock (products)
             {
                 if (!products.ContainsKey(productId))
@@ -203,10 +206,10 @@ namespace DorroRo
                     products[productId].vapi = dorroroVapi;
                     products[productId].hdorroro = dorroroHandle;
                 }
+                // Returns the cached instance; repeated calls with the same id give the same object
+                // and ignore later vmoptions.
+                return products[productId];
             }
-            // Returns the cached instance; repeated calls with the same id give the same object
-            // and ignore later vmoptions.
-            return products[productId];
         }
 
         /// <summary>
@@ -277,8 +280,8 @@ namespace DorroRo
                     products[productId].vapi = dorroroVapi;
                     products[productId].hdorroro = dorroroHandle;
                 }
+                return products[productId];
             }
-            return products[productId];
         }
 		
 		
