@@ -1,6 +1,6 @@
 
 ''' <summary>
-''' The host's databases (issue 8): each job of the data layer on fresh copies of the shipped
+''' The host's databases: each job of the data layer on fresh copies of the shipped
 ''' databases, through the program's routines and SQL, then read back. Patient 1 is DUPONT Marie,
 ''' with a chronic WARFARINE line (3400930003015) from an earlier prescription of 2024-01-15.
 ''' The SQL rewrites they rest on: #date# (DateJet_FinDeTraitementComprise, the history's filter),
