@@ -93,7 +93,7 @@ namespace DorroRo.Domain
                 // instead of an exception.
                 string text=Marshal.PtrToStringAnsi(Document_getURL(_pointer));
 				if (!string.IsNullOrEmpty(text))
-					return new Uri(new System.ComponentModel.CharConverter().ConvertToString(text)); else return null;
+					return new Uri(text); else return null;
             }
         }
 		
