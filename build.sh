@@ -4,7 +4,7 @@ set -e
 cd "$(dirname "$0")"
 make -s -C stubs/native OUT="$PWD/out"
 make -s -C stubs/data OUT="$PWD/out"
-for p in 003_DorroRo/src/DorroRo.csproj 001_ShamanLapWrapper/src/ShamanLapWrapper.vbproj 002_CyroVia/src/CyroVia.vbproj tests/*/*.??proj; do
+for p in DorroRo/src/DorroRo.csproj ShamanLapWrapper/src/ShamanLapWrapper.vbproj CyroVia/src/CyroVia.vbproj tests/*/*.??proj; do
   dotnet build "$p" -nologo -v:q -clp:ErrorsOnly
 done
 if [ "$1" = test ]; then

@@ -1,5 +1,5 @@
 ' Stand-in for Telerik WinControls (no registry serves it), over plain WinForms.
-' Menu items, the drop-down button and the command bar that 002_CyroVia uses.
+' Menu items, the drop-down button and the command bar that CyroVia uses.
 
 Imports Telerik.WinControls
 Imports Telerik.WinControls.Enumerations

@@ -1,5 +1,5 @@
 ' Stand-in for Telerik WinControls (no registry serves it), over plain WinForms.
-' The form, page view, calendar, editors and desktop alert that 002_CyroVia uses.
+' The form, page view, calendar, editors and desktop alert that CyroVia uses.
 
 Imports Telerik.WinControls
 

@@ -1,5 +1,5 @@
 ' Stand-in for Telerik WinControls (no registry serves it), over plain WinForms.
-' Base types, enums, shapes and themes that 002_CyroVia uses.
+' Base types, enums, shapes and themes that CyroVia uses.
 
 Namespace Global.Telerik.WinControls
 

@@ -1,5 +1,5 @@
 ' Stand-in for Telerik WinControls (no registry serves it), over plain WinForms.
-' Split containers and the docking layout that 002_CyroVia uses: split containers share their
+' Split containers and the docking layout that CyroVia uses: split containers share their
 ' length among their children along Orientation, with draggable splitters; tool windows are tab pages.
 
 Imports Telerik.WinControls

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The wrapper of 001 driving a real "CyroVia.exe VIDAL" started from out/: the wrapper writes CYROVIA.txt and
+''' The wrapper of ShamanLapWrapper driving a real "CyroVia.exe VIDAL" started from out/: the wrapper writes CYROVIA.txt and
 ''' posts the command, CyroVia answers in CYROVIA.OUT (both beside the two programs, in out/).
 ''' </summary>
 Public Class MessagesTests

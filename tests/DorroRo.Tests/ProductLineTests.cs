@@ -5,7 +5,7 @@ using Xunit;
 namespace DorroRo.Tests
 {
     /// <summary>
-    /// 003's own rules that the program's Job rests on: the product line that Vidal_Init opens and CloseJob
+    /// DorroRo's own rules that the program's Job rests on: the product line that Vidal_Init opens and CloseJob
     /// drops, and the lists that every search iterates (native handles read through getCount/getItem).
     /// </summary>
     public class ProductLineTests

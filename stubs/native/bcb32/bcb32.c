@@ -1,4 +1,4 @@
-/* A stand-in for bcb32.dll, the second drug engine that 002_CyroVia declares in BCB32.vb, used because
+/* A stand-in for bcb32.dll, the second drug engine that CyroVia declares in BCB32.vb, used because
  * that engine cannot be had here. Built as libbcb32.so (Mono loads it for DllImport("bcb32.dll")).
  * It holds only the exports the program calls, plus SetString_Bcb/GetString_Bcb/GetLenString_Bcb,
  * through which the program's clipboard stand-in (stubs/Clipboard) hands text to and from it.

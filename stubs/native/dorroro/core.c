@@ -393,6 +393,6 @@ i32 DoseUnitList_getItem(i32 h, i32 i)
 	return l && i >= 0 && i < l->n ? l->it[i].a[0] : -1;
 }
 
-/* every _release that 003 declares (finalizers call them, also with 0 after Dispose) */
+/* every _release that DorroRo declares (finalizers call them, also with 0 after Dispose) */
 #define R(X) void X##_release(i32 h) { rel(h); }
 #include "releases.h"

@@ -1,4 +1,4 @@
-/* Stand-in for dorroro.dll (the real engine cannot be had here): the types whose _release 003 declares. */
+/* Stand-in for dorroro.dll (the real engine cannot be had here): the types whose _release DorroRo declares. */
 R(ActivePrincipleDoseList) R(ActivePrincipleDoseRangeList) R(ActivePrincipleDoseRange) R(ActivePrincipleDose) R(ActivePrincipleDosesList) R(ActivePrincipleDoses) 
 R(ActiveSubstanceInformationList) R(ActiveSubstanceInformation) R(AldAtcList) R(AldAtc) R(AldList) R(Ald) 
 R(AlertList) R(Alert) R(AllergyList) R(Allergy) R(ApparatusList) R(Apparatus) 
