@@ -564,7 +564,7 @@ Partial Public Class Job
     ''' Returns one line per molecule as "Name;Id;", CRLF-terminated. An empty match list gives an
     ''' empty string.
     ''' </summary>
-    Public Function searchModecule(ByVal ALib As String) As String
+    Public Function searchMolecule(ByVal ALib As String) As String
 
         Dim i As Integer
         Dim liste As New List(Of String)
@@ -586,7 +586,7 @@ Partial Public Class Job
 
         Next
 
-        searchModecule = listestring.ToString()
+        searchMolecule = listestring.ToString()
     End Function
 
 End Class
