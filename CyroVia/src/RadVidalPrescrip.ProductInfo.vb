@@ -134,11 +134,11 @@ Partial Public Class RadVidalPrescrip
                     Case BaseHAS.BaseVidalExpert
                         Dim FontBold As System.Drawing.Font
                         Dim dTable As DataTable
-                        Dim Info As Form5
+                        Dim Info As FrmSMR_ASMR
                         Dim LinkSMRColumn As DataGridViewLinkColumn
                         Dim LinkSMRColumn2 As DataGridViewLinkColumn
                         dTable = GblShLAP.GetProductSMR_ASMR_DataSet(ProductID, BCBCIP13)
-                        Info = New Form5()
+                        Info = New FrmSMR_ASMR()
                         Info.DataGridInfo.GridColor = Color.CadetBlue
                         Info.DataGridInfo.DataSource = dTable
                         Info.DataGridInfo.Update()
@@ -332,7 +332,7 @@ Partial Public Class RadVidalPrescrip
 
             Case "Composition"
                 Dim CompoData As Collection(Of DrugItem)
-                Dim Form4 As Form4
+                Dim FrmComposition As FrmComposition
                 Dim SortValeur As System.ComponentModel.SortDescription
                 Dim SortRubrique As System.ComponentModel.SortDescription
 
@@ -343,25 +343,25 @@ Partial Public Class RadVidalPrescrip
 
                 SortValeur = New System.ComponentModel.SortDescription("valeur", System.ComponentModel.ListSortDirection.Ascending)
                 SortRubrique = New System.ComponentModel.SortDescription("rubrique", System.ComponentModel.ListSortDirection.Ascending)
-                Form4 = New Form4()
+                FrmComposition = New FrmComposition()
                 ' The form must stop being top-level before it is added to PanelRubrique.Controls,
                 ' because adding a top-level form to a control collection throws.
-                Form4.TopLevel = False
-                Form4.CompositionView1.CompoList.ItemsSource = CompoData
+                FrmComposition.TopLevel = False
+                FrmComposition.CompositionView1.CompoList.ItemsSource = CompoData
                 ' The list sorts by valeur first and then by rubrique. These names must match
                 ' DrugItem property names.
-                Form4.CompositionView1.CompoList.Items.SortDescriptions.Add(SortValeur)
-                Form4.CompositionView1.CompoList.Items.SortDescriptions.Add(SortRubrique)
+                FrmComposition.CompositionView1.CompoList.Items.SortDescriptions.Add(SortValeur)
+                FrmComposition.CompositionView1.CompoList.Items.SortDescriptions.Add(SortRubrique)
 
-                Form4.TopLevel = False
+                FrmComposition.TopLevel = False
                 PanelRubrique.Visible = True
                 PanelRubrique.BringToFront()
                 PanelRubrique.Controls.Clear()
-                PanelRubrique.Controls.Add(Form4)
-                Form4.FormBorderStyle = Windows.Forms.FormBorderStyle.None
-                Form4.Dock = DockStyle.Fill
-                Form4.BringToFront()
-                Form4.Show()
+                PanelRubrique.Controls.Add(FrmComposition)
+                FrmComposition.FormBorderStyle = Windows.Forms.FormBorderStyle.None
+                FrmComposition.Dock = DockStyle.Fill
+                FrmComposition.BringToFront()
+                FrmComposition.Show()
 
         End Select
 

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class Form4
+Partial Class FrmSMR_ASMR
     Inherits System.Windows.Forms.Form
 
     'Form remplace la méthode Dispose pour nettoyer la liste des composants.
@@ -22,32 +22,37 @@ Partial Class Form4
     'Ne la modifiez pas à l'aide de l'éditeur de code.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.ElementComposition = New System.Windows.Forms.Integration.ElementHost()
-        Me.CompositionView1 = New CyroVia.CompositionView()
+        Me.DataGridInfo = New System.Windows.Forms.DataGridView()
+        CType(Me.DataGridInfo, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
-        'ElementComposition
+        'DataGridInfo
         '
-        Me.ElementComposition.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.ElementComposition.Location = New System.Drawing.Point(0, 0)
-        Me.ElementComposition.Name = "ElementComposition"
-        Me.ElementComposition.Size = New System.Drawing.Size(490, 201)
-        Me.ElementComposition.TabIndex = 0
-        Me.ElementComposition.Text = "ElementHost1"
-        Me.ElementComposition.Child = Me.CompositionView1
+        Me.DataGridInfo.AllowUserToAddRows = False
+        Me.DataGridInfo.AllowUserToDeleteRows = False
+        Me.DataGridInfo.BackgroundColor = System.Drawing.SystemColors.Window
+        Me.DataGridInfo.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.DataGridInfo.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.DataGridInfo.Location = New System.Drawing.Point(0, 0)
+        Me.DataGridInfo.Name = "DataGridInfo"
+        Me.DataGridInfo.ReadOnly = True
+        Me.DataGridInfo.RowHeadersVisible = False
+        Me.DataGridInfo.Size = New System.Drawing.Size(900, 400)
+        Me.DataGridInfo.TabIndex = 0
         '
-        'Form4
+        'FrmSMR_ASMR
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(490, 201)
-        Me.Controls.Add(Me.ElementComposition)
+        Me.ClientSize = New System.Drawing.Size(900, 400)
+        Me.Controls.Add(Me.DataGridInfo)
         Me.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Name = "Form4"
-        Me.Text = "Composition"
+        Me.Name = "FrmSMR_ASMR"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "SMR / ASMR"
+        CType(Me.DataGridInfo, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents ElementComposition As System.Windows.Forms.Integration.ElementHost
-    Friend CompositionView1 As CyroVia.CompositionView
+    Friend WithEvents DataGridInfo As System.Windows.Forms.DataGridView
 End Class

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class Form5
+Partial Class FrmComposition
     Inherits System.Windows.Forms.Form
 
     'Form remplace la méthode Dispose pour nettoyer la liste des composants.
@@ -22,37 +22,32 @@ Partial Class Form5
     'Ne la modifiez pas à l'aide de l'éditeur de code.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.DataGridInfo = New System.Windows.Forms.DataGridView()
-        CType(Me.DataGridInfo, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.ElementComposition = New System.Windows.Forms.Integration.ElementHost()
+        Me.CompositionView1 = New CyroVia.CompositionView()
         Me.SuspendLayout()
         '
-        'DataGridInfo
+        'ElementComposition
         '
-        Me.DataGridInfo.AllowUserToAddRows = False
-        Me.DataGridInfo.AllowUserToDeleteRows = False
-        Me.DataGridInfo.BackgroundColor = System.Drawing.SystemColors.Window
-        Me.DataGridInfo.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridInfo.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.DataGridInfo.Location = New System.Drawing.Point(0, 0)
-        Me.DataGridInfo.Name = "DataGridInfo"
-        Me.DataGridInfo.ReadOnly = True
-        Me.DataGridInfo.RowHeadersVisible = False
-        Me.DataGridInfo.Size = New System.Drawing.Size(900, 400)
-        Me.DataGridInfo.TabIndex = 0
+        Me.ElementComposition.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ElementComposition.Location = New System.Drawing.Point(0, 0)
+        Me.ElementComposition.Name = "ElementComposition"
+        Me.ElementComposition.Size = New System.Drawing.Size(490, 201)
+        Me.ElementComposition.TabIndex = 0
+        Me.ElementComposition.Text = "ElementHost1"
+        Me.ElementComposition.Child = Me.CompositionView1
         '
-        'Form5
+        'FrmComposition
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(900, 400)
-        Me.Controls.Add(Me.DataGridInfo)
+        Me.ClientSize = New System.Drawing.Size(490, 201)
+        Me.Controls.Add(Me.ElementComposition)
         Me.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Name = "Form5"
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
-        Me.Text = "SMR / ASMR"
-        CType(Me.DataGridInfo, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.Name = "FrmComposition"
+        Me.Text = "Composition"
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents DataGridInfo As System.Windows.Forms.DataGridView
+    Friend WithEvents ElementComposition As System.Windows.Forms.Integration.ElementHost
+    Friend CompositionView1 As CyroVia.CompositionView
 End Class

@@ -3,7 +3,7 @@
 ''' table de GetProductSMR_ASMR_DataSet, y ajoute les colonnes de liens "Date SMR" (Date) et
 ''' "Date ASMR" (DateASMR), puis l'affiche en dialogue.
 ''' </summary>
-Public Class Form5
+Public Class FrmSMR_ASMR
 
     ''' <summary>
     ''' Un clic sur une date ouvre l'avis : l'adresse est dans la colonne cachée URLSMR ou URLASMR

@@ -3,6 +3,6 @@
 ''' formulaire est rempli et incrusté dans PanelRubrique par RadVidalPrescrip (rubrique
 ''' "Composition").
 ''' </summary>
-Public Class Form4
+Public Class FrmComposition
 
 End Class
