@@ -67,14 +67,12 @@ namespace DorroRo.Services
 		public Domain.CommonNameGroupWarningList SearchByCommonNameGroupId(
 			int commonNameGroupId)
 		{
-			// The native int is widened to IntPtr only so it can be compared with IntPtr.Zero. It
-			// is then cast back to int for the wrapper.
-			IntPtr pointer = (IntPtr)WarningService_searchByCommonNameGroupId(vapi, commonNameGroupId);
+			int pointer = WarningService_searchByCommonNameGroupId(vapi, commonNameGroupId);
 
 			// A handle of 0 means no result, and the method returns null rather than an empty
 			// list.
-			if (pointer != IntPtr.Zero)
-				return new Domain.CommonNameGroupWarningList((int)pointer);
+			if (pointer != 0)
+				return new Domain.CommonNameGroupWarningList(pointer);
 			else
 				return null;
 		}
@@ -87,10 +85,10 @@ namespace DorroRo.Services
 			int warningId)
 		{
 			// Returns a single Warning, or null when the id is not found.
-			IntPtr pointer = (IntPtr)WarningService_searchById(vapi, warningId);
+			int pointer = WarningService_searchById(vapi, warningId);
 
-			if (pointer != IntPtr.Zero)
-				return new Domain.Warning((int)pointer);
+			if (pointer != 0)
+				return new Domain.Warning(pointer);
 			else
 				return null;
 		}
@@ -103,10 +101,10 @@ namespace DorroRo.Services
 			String name)
 		{
 			// Despite the summary, a name can match several warnings, so the result is a list.
-			IntPtr pointer = (IntPtr)WarningService_searchByName(vapi, name);
+			int pointer = WarningService_searchByName(vapi, name);
 
-			if (pointer != IntPtr.Zero)
-				return new Domain.WarningList((int)pointer);
+			if (pointer != 0)
+				return new Domain.WarningList(pointer);
 			else
 				return null;
 		}
@@ -119,10 +117,10 @@ namespace DorroRo.Services
 			int productId)
 		{
 			// Each item couples a comment with its Warning. Disposing the list destroys the items.
-			IntPtr pointer = (IntPtr)WarningService_searchByProductId(vapi, productId);
+			int pointer = WarningService_searchByProductId(vapi, productId);
 
-			if (pointer != IntPtr.Zero)
-				return new Domain.WarningCommentCoupleList((int)pointer);
+			if (pointer != 0)
+				return new Domain.WarningCommentCoupleList(pointer);
 			else
 				return null;
 		}
