@@ -82,8 +82,8 @@ Partial Public Class RadVidalPrescrip
         AddHandler office2010SilverButton.Click, AddressOf changeTheme_Click
         AddHandler ControlDefault.Click, AddressOf changeTheme_Click
         AddHandler telerikButton.Click, AddressOf changeTheme_Click
-        AddHandler Me.FormClosing, AddressOf RadForm1_FormClosing
-        AddHandler Me.Shown, AddressOf RadForm1_Shown
+        AddHandler Me.FormClosing, AddressOf RadVidalPrescrip_FormClosing
+        AddHandler Me.Shown, AddressOf RadVidalPrescrip_Shown
         AddHandler PrescripView1.Selection, AddressOf PrescripView1_Selection
         AddHandler RadMenuItemCodeATC.Click, AddressOf ModeRecherche_Click
         AddHandler RadMenuItemLIBATC.Click, AddressOf ModeRecherche_Click
@@ -228,14 +228,14 @@ Partial Public Class RadVidalPrescrip
 
     End Sub
 
-    Private Sub RadForm1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub RadVidalPrescrip_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
         ' The layout is saved on every close, whatever CustomLayout says. The file name must match
-        ' the one read in RadForm1_Shown.
+        ' the one read in RadVidalPrescrip_Shown.
         RadDock1.SaveToXml(GblShLAP.CheminLocal() & "\prescriplayaout.xml")
     End Sub
 
 
-    Private Sub RadForm1_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RadVidalPrescrip_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
         ' The saved layout is restored only when CustomLayout hid the dock at load. The dock stays
         ' hidden while the XML is applied, then panels are resized to the restored sizes.
         If Not RadDock1.Visible Then
