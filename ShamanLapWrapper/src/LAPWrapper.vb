@@ -142,6 +142,7 @@ Public Class LAPWrapper
       End Using
 
       msgme.SendMessageToVBNET(2)
+      Return String.Empty
    End Function
 
 
