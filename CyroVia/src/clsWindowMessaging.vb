@@ -238,10 +238,10 @@ Implements IDisposable
     End Property
     '****************   C# SERVER WINDOW  *******************
     Public Sub Dispose() Implements IDisposable.Dispose
-        ' Only an attached handle is released. After that Handle is zero, so a second Dispose does
+        ' Only an existing window is destroyed. After that Handle is zero, so a second Dispose does
         ' nothing.
         If Not Handle.Equals(IntPtr.Zero) Then
-            ReleaseHandle()
+            DestroyHandle()
         End If
 
     End Sub

@@ -150,11 +150,11 @@ Public Class clsWindowMessaging
     End Sub
 
     ''' <summary>
-    ''' ReleaseHandle sets Handle back to Zero, so a second Dispose does nothing.
+    ''' DestroyHandle sets Handle back to Zero, so a second Dispose does nothing.
     ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         ' DISPOSING THE WINDOW (WHEN DONE WITH IT)
-        If Not Me.Handle.Equals(IntPtr.Zero) Then MyBase.ReleaseHandle()
+        If Not Me.Handle.Equals(IntPtr.Zero) Then MyBase.DestroyHandle()
     End Sub
 
 End Class
