@@ -52,7 +52,7 @@ Module BCB32
 
     <DllImport("bcb32.dll", CharSet:=CharSet.Ansi, EntryPoint:="SetString_Bcb")> Function SetString_Bcb(ByVal Var As String) As Integer
     End Function
-    <DllImport("bcb32.dll", CharSet:=CharSet.Ansi, EntryPoint:="GetString_Bcb")> Function GetString_Bcb(ByVal Var As String) As Integer
+    <DllImport("bcb32.dll", CharSet:=CharSet.Ansi, EntryPoint:="GetString_Bcb")> Function GetString_Bcb(<MarshalAs(UnmanagedType.VBByRefStr)> ByRef Var As String) As Integer
     End Function
     <DllImport("bcb32.dll", CharSet:=CharSet.Ansi, EntryPoint:="GetLenString_Bcb")> Function GetLenString_Bcb() As Integer
     End Function
@@ -67,13 +67,13 @@ Module BCB32
     <DllImport("bcb32.dll", CharSet:=CharSet.Ansi, EntryPoint:="MonographieHtml_Bcb")> Function MonographieHtml_Bcb(ByVal CIP As String, ByVal FileName As String, ByVal FileCss As String) As Integer
     End Function
     ''' <summary>
-    ''' Age is a String here but an Integer in ContreIndicationsProfil3Html_Bcb and a Long in
+    ''' Age is a String here but an Integer in ContreIndicationsProfil3Html_Bcb and in
     ''' Interactions2_Bcb. Each call must supply the type its own declaration names.
     ''' </summary>
     <DllImport("bcb32.dll", CharSet:=CharSet.Ansi, EntryPoint:="Interactions2Html_Bcb")> Function Interactions2Html_Bcb(ByVal CIP As String, ByVal PAtho As String, ByVal Qualifiants As String, ByVal Age As String, ByVal Poids As Integer, ByVal Grossesse As Integer, ByVal Allaitement As Integer, ByVal PtrSexe As String, ByVal CheminFichier As String, ByVal FileCss As String) As Integer
     End Function
 
-    <DllImport("bcb32.dll", CharSet:=CharSet.Ansi, EntryPoint:="Info_Bcb")> Function Info_Bcb(ByVal CheminBCB As String, ByVal Retour As String) As Integer
+    <DllImport("bcb32.dll", CharSet:=CharSet.Ansi, EntryPoint:="Info_Bcb")> Function Info_Bcb(ByVal CheminBCB As String, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef Retour As String) As Integer
     End Function
     <DllImport("bcb32.dll", CharSet:=CharSet.Ansi, EntryPoint:="Economique_Bcb")> Function Economique_Bcb(ByVal CIP As String, ByVal var As String) As Integer
     End Function
@@ -156,12 +156,12 @@ Module BCB32
     End Function
 
     ''' <summary>
-    ''' Age, Poids and Taille are VB Long (64 bits) here and in PosoDec_Bcb. Integer arguments widen
-    ''' to Long implicitly.
+    ''' Age, Poids and Taille are 32-bit Integer here and in PosoDec_Bcb. Long arguments narrow
+    ''' to Integer implicitly.
     ''' </summary>
-    <DllImport("bcb32.dll", CharSet:=CharSet.Ansi, EntryPoint:="PosoListe_Bcb")> Function PosoListe_Bcb(ByVal CIP As String, ByVal Var As String, ByVal Terrain As String, ByVal Age As Long, ByVal Poids As Long, ByVal Taille As Long, ByVal Sexe As String) As Integer
+    <DllImport("bcb32.dll", CharSet:=CharSet.Ansi, EntryPoint:="PosoListe_Bcb")> Function PosoListe_Bcb(ByVal CIP As String, ByVal Var As String, ByVal Terrain As String, ByVal Age As Integer, ByVal Poids As Integer, ByVal Taille As Integer, ByVal Sexe As String) As Integer
     End Function
-    <DllImport("bcb32.dll", CharSet:=CharSet.Ansi, EntryPoint:="PosoDec_Bcb")> Function PosoDec_Bcb(ByVal Code As String, ByVal Poids As Long, ByVal Taille As Long, ByVal TypePoso As String) As Integer
+    <DllImport("bcb32.dll", CharSet:=CharSet.Ansi, EntryPoint:="PosoDec_Bcb")> Function PosoDec_Bcb(ByVal Code As String, ByVal Poids As Integer, ByVal Taille As Integer, ByVal TypePoso As String) As Integer
     End Function
 
     <DllImport("bcb32.dll", CharSet:=CharSet.Ansi, EntryPoint:="PosoLoad_Bcb")> Function PosoLoad_Bcb(ByVal Code As String, ByVal TypePoso As String) As Integer
@@ -169,7 +169,7 @@ Module BCB32
     <DllImport("bcb32.dll", CharSet:=CharSet.Ansi, EntryPoint:="UnitesPrisesProduit_Bcb")> Function UnitesPrisesProduit_Bcb(ByVal CodeCIP As String, ByVal Code1 As String, ByVal Code2 As String) As Integer
     End Function
 
-    <DllImport("bcb32.dll", CharSet:=CharSet.Ansi, EntryPoint:="LibelleUnitePrise_Bcb")> Function LibelleUnitePrise_Bcb(ByVal CodeUnite As Long, ByVal LibelleUnite As String) As Integer
+    <DllImport("bcb32.dll", CharSet:=CharSet.Ansi, EntryPoint:="LibelleUnitePrise_Bcb")> Function LibelleUnitePrise_Bcb(ByVal CodeUnite As Integer, ByVal LibelleUnite As String) As Integer
     End Function
 
     <DllImport("bcb32.dll", CharSet:=CharSet.Ansi, EntryPoint:="ProduitSupprime_Bcb")> Function ProduitSupprime_Bcb(ByVal CIP As String, ByVal Info As String) As Integer
@@ -219,10 +219,10 @@ Module BCB32
     End Function
 
     ''' <summary>
-    ''' Grossesse is a Long but Allaitement is a String in this import, unlike the Integer pair in
+    ''' Grossesse is an Integer but Allaitement is a String in this import, unlike the Integer pair in
     ''' the Profil3 imports. Arguments must be given in these types.
     ''' </summary>
-    <DllImport("bcb32.dll", CharSet:=CharSet.Ansi, EntryPoint:="Interactions2_Bcb")> Function Interactions2_Bcb(ByVal Tab_CIP As String, ByVal Tab_CI As String, ByVal Tab_QualifCI As String, ByVal Tab_Interaction As String, ByVal Age As Long, ByVal Poids As Long, ByVal Grossesse As Long, ByVal Allaitement As String, ByVal Sexe As String) As Integer
+    <DllImport("bcb32.dll", CharSet:=CharSet.Ansi, EntryPoint:="Interactions2_Bcb")> Function Interactions2_Bcb(ByVal Tab_CIP As String, ByVal Tab_CI As String, ByVal Tab_QualifCI As String, ByVal Tab_Interaction As String, ByVal Age As Integer, ByVal Poids As Integer, ByVal Grossesse As Integer, ByVal Allaitement As String, ByVal Sexe As String) As Integer
     End Function
 
     ' ================== DOUBLONS =====================

@@ -17,14 +17,10 @@ Namespace My
     End Class
 
     Friend Class BcbClipboard
-        ' The declared GetString_Bcb takes a ByVal String, which brings nothing back; a byte buffer does.
-        <DllImport("bcb32.dll", EntryPoint:="GetString_Bcb")> Private Shared Function GetString_Bcb(ByVal Buffer As Byte()) As Integer
-        End Function
-
         Public Function GetText() As String
-            Dim Buffer(BCB32.GetLenString_Bcb()) As Byte
-            GetString_Bcb(Buffer)
-            Return System.Text.Encoding.UTF8.GetString(Buffer, 0, Buffer.Length - 1)
+            Dim Text As New String(" "c, BCB32.GetLenString_Bcb())
+            BCB32.GetString_Bcb(Text)
+            Return Text
         End Function
 
         Public Sub SetText(ByVal Text As String)

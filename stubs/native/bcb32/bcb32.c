@@ -504,7 +504,7 @@ static int interactions(FILE *fp)
     free(s);
     return n;
 }
-int Interactions2_Bcb(const char *a, const char *b, const char *c, const char *d, int64_t age, int64_t poids, int64_t gross, const char *allait, const char *sexe)
+int Interactions2_Bcb(const char *a, const char *b, const char *c, const char *d, int age, int poids, int gross, const char *allait, const char *sexe)
 {
     return give(interactions(NULL));
 }
@@ -628,10 +628,10 @@ int UnitesPrisesProduit_Bcb(const char *cip, const char *c1, const char *c2)
     return give(0);
 }
 
-int LibelleUnitePrise_Bcb(int64_t code, const char *v)
+int LibelleUnitePrise_Bcb(int code, const char *v)
 {
     char id[24];
-    snprintf(id, sizeof id, "%lld", (long long)code);
+    snprintf(id, sizeof id, "%d", code);
     return label('U', id);
 }
 
