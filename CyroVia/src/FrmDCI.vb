@@ -10,8 +10,8 @@ Public Class FrmDCI
         data.Columns.Add("DCI", GetType(Boolean))
         data.Columns.Add("Produit")
         data.Columns.Add("Posologie")
-        ' Grid row i stands for LesProduits item i; BValid_Click reads the checkboxes back by that
-        ' index.
+        ' DataTable row i stands for LesProduits item i; BValid_Click reads the DCI choices back by
+        ' that index.
         For nbrEffet = 0 To LesProduits.Count - 1
             Dim presc As PrescriptionItem = LesProduits.Item(nbrEffet)
             Dim leCIP13, LeNomDU, LaPoso, LaPrese As String
@@ -58,7 +58,7 @@ Public Class FrmDCI
     ''' </summary>
     Private Sub DataGridEnCours_CellContentClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridEnCours.CellContentClick
 
-        If e.ColumnIndex = 0 Then
+        If e.ColumnIndex = 0 AndAlso e.RowIndex >= 0 Then
             If DataGridEnCours.Rows(e.RowIndex).Cells("DCI").Value Then
                 DataGridEnCours.Rows(e.RowIndex).Cells("DCI").Value = False
             Else
@@ -76,7 +76,7 @@ Public Class FrmDCI
             Dim LeNomCompSDCI As Boolean
             LeNomDCI = ""
             LeNomComp = presc.NomProduit
-            LeNomCompSDCI = DataGridEnCours.Rows(nbrEffet).Cells("DCI").Value
+            LeNomCompSDCI = CType(DataGridEnCours.DataSource, DataTable).Rows(nbrEffet)("DCI")
 
             Select Case presc.DrugType
                 Case "P"
