@@ -34,11 +34,13 @@ Public Class FrmFavoris
                 ' giving "CIP0006"; OnRowUpdated then writes CIP13 from the new Compteur.
                 LeCIP13 = "CIP" & HexaString(Hex(LeCompteur))
                 Dim da As OleDbDataAdapter = New OleDbDataAdapter("SELECT * FROM MEDICAMENT ORDER BY Compteur", ConnexionOrdoDb)
-                ' Only LIB is sent by the insert; USER and CIP13 reach the database through the
-                ' UPDATE in OnRowUpdated.
-                da.InsertCommand = New OleDbCommand("INSERT INTO MEDICAMENT (LIB) Values(?)", ConnexionOrdoDb)
+                ' LIB, POSOLOGIE and BULK are sent by the insert; USER and CIP13 reach the database
+                ' through the UPDATE in OnRowUpdated.
+                da.InsertCommand = New OleDbCommand("INSERT INTO MEDICAMENT (LIB, POSOLOGIE, BULK) Values(?, ?, ?)", ConnexionOrdoDb)
                 da.InsertCommand.CommandType = CommandType.Text
                 da.InsertCommand.Parameters.Add("@LIB", OleDbType.Char, 100, "LIB")
+                da.InsertCommand.Parameters.Add("@POSOLOGIE", OleDbType.Char, 255, "POSOLOGIE")
+                da.InsertCommand.Parameters.Add("@BULK", OleDbType.Char, 255, "BULK")
 
                 Dim ds As New DataSet()
                 ' Fill supplies the schema NewRow needs for LIB, POSOLOGIE, USER, BULK and CIP13.
@@ -47,7 +49,7 @@ Public Class FrmFavoris
 
                 Dim r As DataRow = ds.Tables("Favoris").NewRow
                 r.Item("LIB") = LeNouveauFavori
-                r.Item("POSOLOGIE") = LeNouveauFavori
+                r.Item("POSOLOGIE") = LaPosologie
                 ' A positive PosoUsercpt wins over UserBanqueMed, the same rule OnRowUpdated
                 ' applies.
                 If PosoUsercpt > 0 Then
