@@ -531,6 +531,7 @@ Module Gbl_Module
         n = ""
 
         ' Decimal points are spelled first, so the digit scan below only meets whole numbers.
+        t = Regex.Replace(t, "(\d\d)\.", "$1 virgule ")
         t = Replace(t, "0.", "zéro virgule ")
         t = Replace(t, "1.", "un virgule ")
         t = Replace(t, "2.", "deux virgule ")
@@ -1047,10 +1048,11 @@ HandleError:
         Try
             Adapt.Fill(DS)
         Catch
+            Throw
         End Try
 
-        ' The ADMIN row must exist. Fill errors are ignored, and an empty result makes Rows(0)
-        ' throw.
+        ' The ADMIN row must exist. Fill errors are passed on to the caller, and an empty result
+        ' makes Rows(0) throw.
         Lerow = DS.Tables(0).Rows(0)
         strNom = CStr(Lerow("NOM"))
         strPrenom = CStr(Lerow("PRENOM"))
@@ -1116,6 +1118,7 @@ HandleError:
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
+        DBCOEUR.Close()
         Return (DsCompoz.Tables(0))
     End Function
 
@@ -1156,6 +1159,7 @@ HandleError:
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
+        DBCOEUR.Close()
         Return (DS.Tables(0))
     End Function
     ''' <summary>Posologies enregistrées pour un produit (par CIP13 ou CIP7)</summary>
@@ -1267,7 +1271,7 @@ HandleError:
                 Dim Chronique As Integer = 1
 
                 Dim nbprises As Single = CalculDoseJ(TabMoment(0))
-                LesProduitsEnCours.Add(New PrescriptionItem(HCOMP, Poso, "", "", "", "", "", "", "", IDRecherche, 0, CInt(Cpt), nbprises, BulkPosologie, datefin, "P", "", Chronique, UnitDosage, 0, CodeCip))
+                LesProduitsEnCours.Add(New PrescriptionItem(HCOMP, Poso, "", "", "", "", "", "", "", IDRecherche, 0, CInt(Cpt), nbprises, BulkPosologie, datefin, TypeDrug, "", Chronique, UnitDosage, 0, CodeCip))
 
             Else
                 ' A chronic treatment whose product can no longer be found is reported and then
@@ -1329,7 +1333,7 @@ HandleError:
                 If MyRow("ORDOCHRONIQUE").ToString <> "" Then Chronique = 1
 
                 Dim nbprises As Single = CalculDoseJ(TabMoment(0))
-                LesProduitsEnCours.Add(New PrescriptionItem(HCOMP, Poso, "", "", "", "", "", "", "", IDRecherche, 0, CInt(Cpt), nbprises, BulkPosologie, datefin, "P", "", Chronique, UnitDosage, 0, CodeCip))
+                LesProduitsEnCours.Add(New PrescriptionItem(HCOMP, Poso, "", "", "", "", "", "", "", IDRecherche, 0, CInt(Cpt), nbprises, BulkPosologie, datefin, TypeDrug, "", Chronique, UnitDosage, 0, CodeCip))
 
             End If
         Next MyRow
@@ -1421,7 +1425,7 @@ HandleError:
             PrescripSql = "INSERT INTO PRESCRIP (Version,Numpa,DateP,DateF,ALD,INDICATION, ATC, CIP13,MED,POSOTEXTE,DCI,LABO,ORDOCHRONIQUE,MINUTES,OUVERTE,IDNAT,[BULK],[USER],chronique,ARRET) VALUES (" & _
                             "'" & VersionBanqueVidal & "'," & Numpa.ToString & "," & DateSQL(DateP) & "," & DateSQL(PI.datefin) & "," & PI.Ald.ToString & ",'" & pSQL(PI.Indications) & "','" & pSQL(NomUnit(0)) & "','" & pSQL(SQLCIP) & "','" & pSQL(PROD) & "','" & pSQL(TxPosologie)
 
-            PrescripSql = PrescripSql & "','" & pSQL(DCI) & "','" & pSQL(LABO) & "','" & pSQL(chron) & "'," & hDeb & "," & NbUnit.ToString & ",'" & pSQL(UseridNat) & "','" & pSQL(PI.bulk) & "'," & UserBanqueMed.ToString & "," & PI.Chronique.ToString & ",0);"
+            PrescripSql = PrescripSql & "','" & pSQL(DCI) & "','" & pSQL(LABO) & "','" & pSQL(If(PI.Chronique = 1, chron, "")) & "'," & hDeb & "," & NbUnit.ToString & ",'" & pSQL(UseridNat) & "','" & pSQL(PI.bulk) & "'," & UserBanqueMed.ToString & "," & PI.Chronique.ToString & ",0);"
             ConnexionBasePatient_ExecuteSQL(PrescripSql)
 
             ' Deleting by CIP13 before the insert keeps at most one chronic row per product and
@@ -1487,6 +1491,7 @@ HandleError:
         Try
             Adapt.Fill(Ds)
         Catch es As Exception
+            Throw
         End Try
         Return Ds.Tables(0)
     End Function
@@ -1506,6 +1511,7 @@ HandleError:
         Try
             Adapt.Fill(Ds)
         Catch es As Exception
+            Throw
         End Try
         Return Ds.Tables(0)
     End Function

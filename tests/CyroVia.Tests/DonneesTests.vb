@@ -109,6 +109,16 @@ Public Class DonneesTests
       Assert.Equal("Reflux", C.Rows(0)("LIBELLE"))
    End Sub
 
+   ''' <summary>A line after a chronic one keeps an empty chronic label; the label returned to the host stays.</summary>
+   <Fact>
+   Public Sub Enregistrer_LigneApresUneLigneChronique()
+      Dim J As Job = Patient(1)
+      LesProduits.Add(Ligne(J, "OMÉPRAZOLE EXEMPLE 20 mg gél gastrorésistante", "1 gélule le soir pendant 1 mois", Omeprazole, "1;00100000;000;0010;1", "Reflux", 1))
+      LesProduits.Add(Ligne(J, "PARACÉTAMOL EXEMPLE 500 mg cp", "2 comprimés 3 fois par jour pendant 7 jours", Paracetamol, "2;10101000;000;7000;1", "", 0))
+      Assert.Equal("Reflux", Poser_LesProduits(Today, False, False))
+      Assert.Equal({"Reflux", ""}, Colonne(Prescription(Today), "ORDOCHRONIQUE"))
+   End Sub
+
    <Fact>
    Public Sub Renouveler_RemplaceLaLigneChronique()
       Dim J As Job = Patient(1)

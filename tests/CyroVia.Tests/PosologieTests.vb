@@ -107,4 +107,10 @@ Public Class PosologieTests
       End Using
    End Sub
 
+   ''' <summary>The posology in words, as the save writes it when asked: a decimal dose of two digits.</summary>
+   <Fact>
+   Sub PosologieEnLettre_NombreDecimal()
+      Assert.Equal("douze virgule cinq ml le soir", PosologieEnLettre("12.5 ml le soir"))
+   End Sub
+
 End Class
