@@ -128,9 +128,7 @@ Partial Public Class Job
                         Dim pieces() = result.Split(vbCrLf)
                         For Each piece In pieces
                             Dim items() = piece.Split("@")
-                            ' A line with fewer than seven fields makes GetValue throw. The empty
-                            ' Catch then ends the loop, and alerts appended before it are still
-                            ' returned.
+                            If items.Length < 7 Then Continue For
                             Dim aerrorline As String = " * " & items.GetValue(2) & " et " & items.GetValue(3) & " " & items.GetValue(4) & vbCrLf & " -> " & items.GetValue(5) & " " & items.GetValue(6)
 
                             lesAlertReturn.Add(aerrorline)
@@ -327,14 +325,15 @@ Partial Public Class Job
                 Dim LaTexte3 As String = LesproduitsDB
                 My.Computer.Clipboard.SetText(LaTexte3)
                 Dim LaTexteRetour As String = My.Computer.Clipboard.GetText
-                ' Unlike Verif_Interactions there is no Try here, so a clipboard error or a short
-                ' result line propagates to the caller.
+                ' Unlike Verif_Interactions there is no Try here, so a clipboard error propagates
+                ' to the caller. Empty lines and lines with fewer than seven fields are skipped.
                 Dim errn As Integer = BCB32.Surdosage_Bcb("", "")
                 If errn > 0 Then
                     Dim result As String = My.Computer.Clipboard.GetText()
-                    Dim pieces() = result.Split(vbCrLf)
+                    Dim pieces() = result.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
                     For Each piece In pieces
                         Dim items() = piece.Split("@")
+                        If items.Length < 7 Then Continue For
                         Dim aerrorline As String = " * " & items.GetValue(2) & " et " & items.GetValue(3) & " " & items.GetValue(4) & vbCrLf & " -> " & items.GetValue(5) & " " & items.GetValue(6)
 
                         lesAlertReturn.Add(aerrorline)
@@ -378,9 +377,10 @@ Partial Public Class Job
 
         If Errn > 0 Then
             Dim result As String = My.Computer.Clipboard.GetText()
-            Dim pieces() = result.Split(vbCrLf)
+            Dim pieces() = result.Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
             For Each piece In pieces
                 Dim items() = piece.Split("@")
+                If items.Length < 7 Then Continue For
                 Dim aerrorline As String = " * " & items.GetValue(2) & " et " & items.GetValue(3) & " " & items.GetValue(4) & vbCrLf & " -> " & items.GetValue(5) & " " & items.GetValue(6)
                 lesAlertReturn.Add(aerrorline)
                 lesAlert2.Append(aerrorline.Trim()).Append(vbCrLf)
