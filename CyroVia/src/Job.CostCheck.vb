@@ -206,9 +206,11 @@ Partial Public Class Job
                             Else
 
                                 i = BCB32.NombreUCDParCIP_Bcb(LeProduit.CIP13, "")
-                                MyPrepa = My.Computer.Clipboard.GetText
-                                Dim MyPartstwo() As String = MyPrepa.Split("@")
-                                nbuncalc = CType(MyPartstwo.GetValue(0), Single)
+                                If i >= 0 Then
+                                    MyPrepa = My.Computer.Clipboard.GetText
+                                    Dim MyPartstwo() As String = MyPrepa.Split("@")
+                                    nbuncalc = CType(MyPartstwo.GetValue(0), Single)
+                                End If
 
                             End If
                             ' Prevents division by zero below.
@@ -243,7 +245,7 @@ Partial Public Class Job
                     listcout.Add("<BR>")
                     listcout.Add("<div align ='center'> Total du traitement :<b>" & coutint.ToString("0.00") & " €</b><i> en boîte : " & prix.ToString("0.00") & " € </i></div>")
 
-                    Result = "Nb lignes évaluées : " & nblignes.ToString & "/ Nb lignes ignorées :" & nblignesSP.ToString() & vbNewLine & "" & "/ Coût Traitement :" & coutint.ToString("0.00") & "€ / En boîte : " & prix.ToString("0.00")
+                    Result = "Nb lignes évaluées : " & (nblignes - nblignesSP).ToString & "/ Nb lignes ignorées :" & nblignesSP.ToString() & vbNewLine & "" & "/ Coût Traitement :" & coutint.ToString("0.00") & "€ / En boîte : " & prix.ToString("0.00")
 
 
                     ' The table is buffered and written after the heading, then the closing tag

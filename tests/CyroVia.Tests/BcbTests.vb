@@ -129,6 +129,8 @@ Public Class BcbTests
       Assert.Equal("", J.VerifCI_Or_Precaution(LesProduits, LesPathosDuPatient, "PE"))
       Assert.StartsWith("* PARALGIX 500 mg cp et CODALGIX 500 mg/30 mg cp (PARACETAMOL)", J.Verif_Redondance(LesProduits, LesPathosDuPatient))
       Assert.StartsWith("* CEFTRIAX 1 g pdre sol inj et CALCIGLU 10 % sol inj (CEFTRIAXONE - GLUCONATE DE CALCIUM)", J.Verif_BCBPhysico(LesProduits, LesPathosDuPatient))
+      ' CEFTRIAX has no price: it is ignored, and counted apart from the five evaluated lines.
+      Assert.StartsWith("Nb lignes évaluées : 5/ Nb lignes ignorées :1", J.Verif_Cout(LesProduits))
       Assert.Contains("* COUMADEX 5 mg cp séc</i></b>" & vbCrLf & vbTab & "Dose journalière supérieure à la dose maximale de 2 comprimé par jour", J.Verif_AlertePosologieAndSurveillance(LesProduits, LesPathosDuPatient))
    End Sub
 
