@@ -400,7 +400,7 @@ Partial Public Class Job
         source = source.Replace("&acute;", "'")
         source = source.Replace("&eacute;", "é")
         source = source.Replace("&egrave;", "è")
-        source = source.Replace("&circ;", "è")
+        source = source.Replace("&circ;", "ˆ")
         source = source.Replace("&agrave;", "à")
         source = source.Replace("&acirc;", "â")
         source = source.Replace("&ecirc;", "ê")
@@ -551,9 +551,9 @@ Public Class LAPWrapper
             Gbl_Module.LesProduits.Clear()
             Gbl_Module.LesProduitsEnCours.Clear()
             Gbl_Module.Poser_LesProduitsEnCours(Gbl_Module.DateDeLaPrescription)
-            ' Once the form has been disposed and set to Nothing below, Show throws and the Catch
+            ' Once the form has been disposed and set to Nothing below, ShowDialog throws and the Catch
             ' creates a new form shown modally.
-            Gbl_Module.LeRadVidalPrescrip.Show()
+            Gbl_Module.LeRadVidalPrescrip.ShowDialog()
         Catch ex As Exception
             ' Under Mono the screen's type does not load (it hosts WPF views), so the method that
             ' builds it cannot run; the answer below is still returned.
