@@ -74,7 +74,7 @@ Partial Public Class Job
 
                 Dim nd2 As TreeNode = Nothing
                 'Reindente le treeview
-                Dim ang As Integer = 0
+                Dim ang As Integer = -1
                 ' ATCS holds the product's class first, then each ancestor in turn. Starting at
                 ' Count - 2 leaves the last ancestor collected out of the tree. As in the BCB
                 ' branch, only the first pass adds a root-level node and the rest form one nested
@@ -83,7 +83,7 @@ Partial Public Class Job
                     If ang < i Then
                         'Ajout un noeud
                         nd = VidalArbo.Nodes.Add(ATCS.Item(i).Id, ATCS.Item(i).Code & " : " & ATCS.Item(i).Name)
-                        nd.Tag = "atc" & (ATCS.Item(i).Code)
+                        nd.Tag = "atc" & (ATCS.Item(i).Id)
                         ang = i
                     Else
                         nd2 = nd.Nodes.Add(ATCS.Item(i).Id, ATCS.Item(i).Code & " : " & ATCS.Item(i).Name)
@@ -129,7 +129,7 @@ Partial Public Class Job
 
                     Dim nd2 As TreeNode = Nothing
                     'Reindente le treeview
-                    Dim ang As Integer = 0
+                    Dim ang As Integer = -1
 
                     ' ArboATC holds the molecule first and the shortest prefix last, so walking it
                     ' backwards builds the tree from the top down. Since i only decreases, only
@@ -231,6 +231,7 @@ Partial Public Class Job
                     ' visited.
                     For Each T In ArrayInter
                         ArrayInter = Split(T, "@")
+                        If ArrayInter.Length < 3 Then Continue For
                         Libelle = Trim(ArrayInter.GetValue(0))
                         Libelle = Replace(Libelle, Chr(9), "")
                         Libelle = Replace(Libelle, Chr(10), "")
@@ -286,6 +287,7 @@ Partial Public Class Job
             ArrayInter2 = Split(LigneCSS, Chr(13))
             For Each T In ArrayInter2
                 ArrayInter = Split(T, "@")
+                If ArrayInter.Length < 3 Then Continue For
                 EnvoiATC = Trim(ArrayInter.GetValue(0))
                 EnvoiATC = Replace(EnvoiATC, Chr(9), "")
                 EnvoiATC = Replace(EnvoiATC, Chr(10), "")
@@ -313,6 +315,7 @@ Partial Public Class Job
             ArrayInter2 = Split(LigneCSS, Chr(13))
             For Each T In ArrayInter2
                 ArrayInter = Split(T, "@")
+                If ArrayInter.Length < 3 Then Continue For
                 EnvoiATC = Trim(ArrayInter.GetValue(0))
                 EnvoiATC = Replace(EnvoiATC, Chr(9), "")
                 EnvoiATC = Replace(EnvoiATC, Chr(10), "")
@@ -424,7 +427,11 @@ Partial Public Class Job
                     chil = BCB32.RechercheCIM10_Bcb(RechercheByName, "")
                 End If
 
-                LigneCss = My.Computer.Clipboard.GetText()
+                If chil >= 0 Then
+                    LigneCss = My.Computer.Clipboard.GetText()
+                Else
+                    LigneCss = ""
+                End If
                 ArrayInter = Split(LigneCss, Chr(13))
 
                 For Each st In ArrayInter
