@@ -139,6 +139,7 @@ SELECT_CASE_New_Enreg_Allerg_BCB:
                     ' must be read right after each call, before the next call overwrites it.
                     ' Clipboard access needs an STA thread.
                     CopyPressepapier = My.Computer.Clipboard.GetText
+                    If rv < 0 Then CopyPressepapier = ""
                     ' Rows are split on CR only, so every row after the first still starts with
                     ' LF. Fields are separated by "@".
                     D = CopyPressepapier.Split(Chr(13))
@@ -267,6 +268,7 @@ SELECT_CASE_Like:
                 Dim CodeIndex As String
                 rv = BCB32.RechercheDicoPathoParPas_Bcb(RechercheByName, "", "", 200)
                 rvStr = My.Computer.Clipboard.GetText
+                If rv < 0 Then rvStr = ""
                 D = rvStr.Split(Chr(13))
                 For Cpt = 0 To D.Length - 1
                     Ligne = D(Cpt)
@@ -392,6 +394,7 @@ SELECT_CASE_Like:
                 rv = BCB32.RechercheMedDCParPas_Bcb(Name, "", "", 100)
 SELECT_CASE_New_Enreg_DCI_Liste:
                 CopyPressepapier = My.Computer.Clipboard.GetText
+                If rv < 0 Then CopyPressepapier = ""
                 D = CopyPressepapier.Split(Chr(13))
                 For Each Mem In D
                     DELIM = Mem.Split("@")
@@ -490,7 +493,7 @@ SELECT_CASE_New_Enreg_DCI_Liste:
             Case Else
 
                 ListPack = vp.GetService(Of PackService)().SearchByProductId(ProductId)
-
+                If ListPack Is Nothing Then Return "1"
 
                 ' Returns the Dose of the first pack only. "1" is returned when the list is empty.
                 For Each pp In ListPack

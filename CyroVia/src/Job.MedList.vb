@@ -309,6 +309,7 @@ Partial Public Class Job
                         ' produced them. Every later read in this loop comes after its own BCB32
                         ' call, so each parse matches the call just made.
                         RetourSub = My.Computer.Clipboard.GetText()
+                        If Ret < 0 Then RetourSub = ""
                         ' Lines are split on CR only, so each line after the first still starts
                         ' with LF. That is why LF is stripped from the CIP below.
                         RtnTab = RetourSub.Split(Chr(13))
