@@ -139,6 +139,10 @@ Partial Public Class Job
                         ' The three flags read as generic, referent, other. For example, "101"
                         ' keeps generics and non-referents and drops referents.
                         Select Case Gbl_Module.FiltreGenerique
+                            Case "100"
+                                TchekGeneric = (GenericLib = "G")
+                            Case "010"
+                                TchekGeneric = (GenericLib = "R")
                             Case "111"
                                 TchekGeneric = True
                             Case "110"
@@ -185,6 +189,12 @@ Partial Public Class Job
 
                                 End Select
                                 Select Case Gbl_Module.FiltreCommercialisation
+                                    Case "1000"
+                                        TchekChoix = (CommercLib = "OK")
+                                    Case "0100"
+                                        TchekChoix = (CommercLib = "N")
+                                    Case "1010"
+                                        TchekChoix = ((CommercLib = "OK") Or (CommercLib = "S"))
                                     Case "1110"
                                         TchekChoix = ((CommercLib = "OK") Or (CommercLib = "N") Or (CommercLib = "S"))
                                     Case "1101"

@@ -48,6 +48,11 @@ Partial Public Class Job
                     p = ProductList(i)
                     curName = p.Name
                     PackList = vp.GetService(Of Services.PackService).SearchByProductId(p.Id)
+                    prixTTC = ""
+                    prixHT = ""
+                    TxRemb = ""
+                    tmpProductType = ""
+                    Dispensation = ""
                     ' Each pack overwrites the price, rate, type and dispensation, so only the
                     ' last pack's values reach the filters and the row.
                     For ip = 0 To PackList.Count - 1
@@ -85,6 +90,12 @@ Partial Public Class Job
                     ' Each character switches on one type, in the order G, R, unclassified. For
                     ' example, "101" keeps generics and unclassified products.
                     Select Case FiltreGenerique
+                        Case "100"
+                            strGENREF = (tmpProductType = "G")
+
+                        Case "010"
+                            strGENREF = (tmpProductType = "R")
+
                         Case "111"
                             strGENREF = True
 
@@ -144,6 +155,12 @@ Partial Public Class Job
                         ' The characters stand for OK, N, S and SP, in that order. For example,
                         ' "1100" keeps marketed and temporarily unavailable products.
                         Select Case FiltreCommercialisation
+                            Case "1000"
+                                strDispo = (tmpDispo = "OK")
+                            Case "0100"
+                                strDispo = (tmpDispo = "N")
+                            Case "1010"
+                                strDispo = (tmpDispo = "OK" Or tmpDispo = "S")
                             Case "1110"
                                 strDispo = (tmpDispo = "OK" Or tmpDispo = "N" Or tmpDispo = "S")
                             Case "1101"
@@ -325,6 +342,11 @@ Partial Public Class Job
                     p = ProductList(i)
                     curName = p.Name
                     PackList = vp.GetService(Of Services.PackService).SearchByProductId(p.Id)
+                    prixTTC = ""
+                    prixHT = ""
+                    TxRemb = ""
+                    tmpProductType = ""
+                    Dispensation = ""
                     For ip = 0 To PackList.Count - 1
                         pa = PackList(ip)
                         prixTTC = pa.PublicPrice.ToString()
@@ -358,6 +380,12 @@ Partial Public Class Job
                     Next ip
 
                     Select Case FiltreGenerique
+                        Case "100"
+                            strGENREF = (tmpProductType = "G")
+
+                        Case "010"
+                            strGENREF = (tmpProductType = "R")
+
                         Case "111"
                             strGENREF = True
 
@@ -410,6 +438,12 @@ Partial Public Class Job
                         End Select
 
                         Select Case FiltreCommercialisation
+                            Case "1000"
+                                strDispo = (tmpDispo = "OK")
+                            Case "0100"
+                                strDispo = (tmpDispo = "N")
+                            Case "1010"
+                                strDispo = (tmpDispo = "OK" Or tmpDispo = "S")
                             Case "1110"
                                 strDispo = (tmpDispo = "OK" Or tmpDispo = "N" Or tmpDispo = "S")
                             Case "1101"

@@ -64,11 +64,15 @@ Partial Public Class Job
 
                         With prodList(i)
                             packlist = vp.GetService(Of DorroRo.Services.PackService)().SearchByProductId(prodList.Item(i).Id)
+                            PackPricePUB = ""
+                            PackPricePerDose = ""
+                            repertoire = ""
+                            tmp = ""
+                            delivrance = ""
 
                             ' Each pack overwrites the price, rate, generic type and dispensing
                             ' place. So the row added below carries the values of the product's
-                            ' last pack. With no packs, the values left from the previous product
-                            ' remain.
+                            ' last pack. With no packs, the values are empty.
                             For DimLoop = 0 To packlist.Count - 1
                                 With packlist.Item(DimLoop)
                                     PackPricePUB = .PublicPrice.ToString
@@ -90,7 +94,7 @@ Partial Public Class Job
                                     End Select
 
                                     ' A place not listed here leaves delivrance unchanged from the
-                                    ' previous pack or product.
+                                    ' previous pack, or empty.
                                     Select Case .DispensationPlace
                                         Case DispensationPlace.DISPENSATIONPLACE_HOSPITAL
                                             delivrance = "H"
@@ -140,10 +144,15 @@ Partial Public Class Job
                                     Case MarketStatus.MARKETSTATUS_PHARMACO_ONEYEAR
                                         tt = "SP"
                                 End Select
-                                ' Combinations not listed here, such as "1000", "0100" or "1010",
-                                ' leave Keepit_D as set for the previous product, which starts
-                                ' True.
+                                ' Combinations not listed here, such as "0000", leave Keepit_D
+                                ' as set for the previous product, which starts True.
                                 Select Case FiltreCommercialisation
+                                    Case "1000"
+                                        Keepit_D = tt = "OK"
+                                    Case "0100"
+                                        Keepit_D = tt = "N"
+                                    Case "1010"
+                                        Keepit_D = tt = "OK" Or tt = "S"
                                     Case "1110"
                                         Keepit_D = tt = "OK" Or tt = "N" Or tt = "S"
                                     Case "1101"

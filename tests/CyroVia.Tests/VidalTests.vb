@@ -103,6 +103,29 @@ Public Class VidalTests
       Assert.Contains("<h1>WARFARINE EXEMPLE 5 mg</h1>", j.GetProductMonographie(301, ""))
    End Sub
 
+   ''' <summary>FiltreVidal's single-type and single-status settings, and all boxes unchecked (read as all).</summary>
+   <Fact>
+   Sub FiltresGeneriqueEtCommercialisation_UnSeulType()
+      Dim j As Job = Vidal()
+      Try
+         FiltreGenerique = "100"
+         Assert.Equal("PARACÉTAMOL EXEMPLE 500 mg cp", Noms(j.GetMedListByPrincipeActif("1", "")))
+         FiltreGenerique = "010"
+         Assert.Equal("PARACÉTAMOL DÉMO 500 mg cp", Noms(j.GetMedListByPrincipeActif("1", "")))
+         FiltreGenerique = "111"
+         FiltreCommercialisation = "0100"
+         Assert.Equal(0, j.GetMedListByPrincipeActif("1", "").Rows.Count)
+         Assert.Equal(0, j.GetProductEquivalentDataSet(103).Rows.Count)
+         FiltreCommercialisation = "0000"
+         Assert.Equal(3, j.GetMedListByPrincipeActif("1", "").Rows.Count)
+         Assert.Equal(2, j.GetProductEquivalentDataSet(103).Rows.Count)
+         Assert.Equal(1, j.GetMedListByATC_DataSet(CStr(j.GetATCDataSet("B01AA", "").Rows(0)(0)), "").Rows.Count)
+      Finally
+         FiltreGenerique = "111"
+         FiltreCommercialisation = "1100"
+      End Try
+   End Sub
+
    <Fact>
    Sub FicheProduit_GroupeGeneriqueEtEquivalents()
       Dim j As Job = Vidal()
