@@ -401,9 +401,13 @@ Partial Public Class Job
             For index As Integer = 0 To products.Count - 1
                 Dim product As DorroRo.Domain.Product = products(index)
                 Dim packs As DorroRo.Domain.PackList = vp.GetService(Of DorroRo.Services.PackService)().SearchByProductId(product.Id)
+                DSPriceStr = ""
+                DSPricePerDoseStr = ""
+                DSRefundingRateStr = ""
+                DSGenericTypeStr = ""
+                DSDispensationPlaceType = ""
                 ' The pack fields are overwritten on each pass, so the row added for this product
-                ' uses the last pack's values. A product with no packs keeps the values set for
-                ' the previous product.
+                ' uses the last pack's values. A product with no packs gets empty values.
                 For j As Integer = 0 To packs.Count - 1
                     Dim pack As DorroRo.Domain.Pack = packs(j)
                     DSPriceStr = pack.PublicPrice.ToString
@@ -419,7 +423,7 @@ Partial Public Class Job
                     End If
 
                     ' A dispensation place not matched here leaves DSDispensationPlaceType as it
-                    ' was for the previous pack or product.
+                    ' was for the previous pack, or empty.
                     If pack.DispensationPlace = DorroRo.Domain.DispensationPlace.DISPENSATIONPLACE_PHARMACY Then
                         DSDispensationPlaceType = "P"
                     ElseIf pack.DispensationPlace = DorroRo.Domain.DispensationPlace.DISPENSATIONPLACE_NOT_HOMOGENEOUS Then
@@ -451,10 +455,10 @@ Partial Public Class Job
 
                 ' FiltreCommercialisation is read as four flags in the order OK, N, S, SP. For
                 ' example, "1100" keeps products mapped to OK or N. "1111" skips the market status
-                ' mapping entirely. Unlisted patterns such as "1000", "1010", "0100" or "0000"
-                ' leave FilterMarketStatus as it was for the previous product, or True for the
-                ' first product.
-                If FiltreCommercialisation = "1111" Then
+                ' mapping entirely, and so does "0000" (no box ticked), as FiltreVidal reads it.
+                ' Unlisted patterns such as "1000", "1010" or "0100" are read flag by flag in the
+                ' same order.
+                If FiltreCommercialisation = "1111" Or FiltreCommercialisation = "0000" Then
                     FilterMarketStatus = True
                 Else
 
@@ -501,13 +505,16 @@ Partial Public Class Job
                             FilterMarketStatus = ((DSMarkettypeStr = "S"))
                         Case "0001"
                             FilterMarketStatus = ((DSMarkettypeStr = "SP"))
+                        Case Else
+                            FilterMarketStatus = ((Mid(FiltreCommercialisation, 1, 1) = "1" And DSMarkettypeStr = "OK") Or (Mid(FiltreCommercialisation, 2, 1) = "1" And DSMarkettypeStr = "N") Or
+                                                  (Mid(FiltreCommercialisation, 3, 1) = "1" And DSMarkettypeStr = "S") Or (Mid(FiltreCommercialisation, 4, 1) = "1" And DSMarkettypeStr = "SP"))
                     End Select
 
                 End If
 
                 ' Only three of the filters vary. FilterMarketAuthorizedStatus is always True
-                ' here. The other two persist across products when their Select finds no matching
-                ' case.
+                ' here. FilterDispensationPlace persists across products when its Select finds no
+                ' matching case.
                 If (FilterMarketStatus And FilterMarketAuthorizedStatus And FilterDispensationPlace) = True Then
                     EquivalentDT.Rows.Add(product.Id, product.Name, DSPriceStr, DSPricePerDoseStr, DSRefundingRateStr, DSGenericTypeStr)
                 End If
