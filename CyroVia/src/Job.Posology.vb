@@ -560,9 +560,9 @@ Partial Public Class Job
                     ' The unit whose label matches unitString, ignoring case, is used. The second
                     ' wins when both match. With no match, or a negative first return, unitid_f
                     ' stays 0.
-                    If nomMesure_1.ToLower = unitString.ToLower Then
+                    If nomMesure_1 IsNot Nothing AndAlso nomMesure_1.ToLower = unitString.ToLower Then
                         unitid_f = unitid : End If
-                    If nomMesure_2.ToLower = unitString.ToLower Then
+                    If nomMesure_2 IsNot Nothing AndAlso nomMesure_2.ToLower = unitString.ToLower Then
                         unitid_f = unitid2 : End If
                 End If
 

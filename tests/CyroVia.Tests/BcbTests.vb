@@ -94,6 +94,9 @@ Public Class BcbTests
       UnitID = 1
       Assert.Equal("", J.CheckTreatmentDurationByID(0, 30, "J", Paralgix))
       Assert.Equal("Durée de traitement supérieure à la durée maximale de 30 jours", J.CheckTreatmentDurationByID(0, 5, "S", Paralgix))
+      ' COUMADEX has no second intake unit: its label lookup fails, and the first unit is still used.
+      BCBCIP13 = Coumadex
+      Assert.Equal("Dose journalière supérieure à la dose maximale de 2 comprimé par jour", J.CheckDailyPosologyByIDWithDosage(0, 10, "comprimé", "J", Coumadex))
    End Sub
 
    ''' <summary>
