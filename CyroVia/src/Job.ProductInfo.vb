@@ -92,7 +92,11 @@ Partial Public Class Job
                 ' CInt(True) is -1 in VB, so Math.Abs keeps the field at 0 or 1.
                 laVignette += ";" & Math.Abs(CInt(Product.DrugInSport)).ToString
                 ' The narcotic flag is read from the first pack only.
-                laVignette += ";" & Math.Abs(CInt(Pack.Item(0).NarcoticPrescription)).ToString
+                If Pack IsNot Nothing AndAlso Pack.Count > 0 Then
+                    laVignette += ";" & Math.Abs(CInt(Pack.Item(0).NarcoticPrescription)).ToString
+                Else
+                    laVignette += ";0"
+                End If
 
                 Select Case Product.Vigilance
                     Case DorroRo.Domain.Vigilance.VIGILANCE_UNSPECIFIED
@@ -125,7 +129,7 @@ Partial Public Class Job
                 Else
                     laVignette += ";0"
                 End If
-                Pack.Dispose()
+                If Pack IsNot Nothing Then Pack.Dispose()
                 Product.Dispose()
             Case BaseHAS.BaseBCB
                 getVoieMulti = BCB32.ProduitSupprime_Bcb(BCBCIP13, "")
@@ -206,8 +210,8 @@ Partial Public Class Job
                 If AsmrList IsNot Nothing Then
                     retour += AsmrList.Count
                 End If
-                SmrList.Dispose()
-                AsmrList.Dispose()
+                If SmrList IsNot Nothing Then SmrList.Dispose()
+                If AsmrList IsNot Nothing Then AsmrList.Dispose()
             Case BaseHAS.BaseBCB
                 retour = BCB32.ProduitSmrAsmr_Bcb(BCBCIP13, "", "", "", "", "")
                 If retour >= 0 Then
@@ -268,6 +272,7 @@ Partial Public Class Job
                 Dim AsmrList As DorroRo.Domain.AsmrList
 
                 SmrList = vp.GetService(Of DorroRo.Services.ProductService).GetSmr(ProductId)
+                If SmrList IsNot Nothing Then
                 For i = 0 To SmrList.Count - 1
                     Dim smr As DorroRo.Domain.Smr
                     smr = SmrList(i)
@@ -288,8 +293,10 @@ Partial Public Class Job
                     dtTransparence.Rows.Add(smr.Id, smr.Comment, libelleDegre, smr.Date.ToShortDateString, smr.Url, "", "", "", "")
                     smr = Nothing
                 Next
+                End If
 
                 AsmrList = vp.GetService(Of DorroRo.Services.ProductService).GetAsmr(ProductId)
+                If AsmrList IsNot Nothing Then
                 For i = 0 To AsmrList.Count - 1
                     Dim asmr As DorroRo.Domain.Asmr
                     Dim drwSelect As DataRow
@@ -308,7 +315,7 @@ Partial Public Class Job
                         Case DorroRo.Domain.AsmrDegree.ASMRDEGREE_UNSPECIFIED
                             libelleDegre = "non précisé"
                     End Select
-                    If i < SmrList.Count Then
+                    If SmrList IsNot Nothing AndAlso i < SmrList.Count Then
                         drwSelect = dtTransparence.Rows(i)
                         drwSelect("ASMR") = asmr.Comment
                         drwSelect("DEGREASMR") = libelleDegre
@@ -319,8 +326,9 @@ Partial Public Class Job
                     End If
                     asmr = Nothing
                 Next
-                SmrList.Dispose()
-                AsmrList.Dispose()
+                End If
+                If SmrList IsNot Nothing Then SmrList.Dispose()
+                If AsmrList IsNot Nothing Then AsmrList.Dispose()
 
             Case BaseHAS.BaseBCB
                 retour = BCB32.ProduitSmrAsmr_Bcb(BCBCIP13, LibelleEtatTransparence, dateTransp, LibelleEtatTranspAsmr, dateAsmr, "")
@@ -401,8 +409,10 @@ Partial Public Class Job
             Dim productList As DorroRo.Domain.ProductList = vp.GetService(Of DorroRo.Services.ProductService).SearchByCommonNameGroupId(productid)
             For Each product As DorroRo.Domain.Product In productList
                 Dim monograph As DorroRo.Domain.Document = vp.GetService(Of DorroRo.Services.DocumentService).GetMonoForProductId(product.Id)
-                strUrl = monograph.UrlAsString
-                monograph.Dispose()
+                If monograph IsNot Nothing Then
+                    strUrl = monograph.UrlAsString
+                    monograph.Dispose()
+                End If
                 Return strUrl
             Next
         End If
