@@ -144,7 +144,14 @@ Partial Public Class Job
 
                                 'ajout de la précaution
                                 listeAlertes.Add(precaution)
+                                lesAlertes.Add(New AlerteItem(3, LeCouple.Cim10.Name, " " & LeCouple.Product.Name))
                                 texte.Append(precaution.Trim).Append(vbCrLf)
+
+                                For Each l As PrescriptionItem In Lesproduits
+                                    If l.ProductId = LeCouple.Product.Id AndAlso l.alerte = 0 Then
+                                        l.alerte = -1
+                                    End If
+                                Next
 
                                 LeCouple = Nothing
                             Next
@@ -267,19 +274,14 @@ Partial Public Class Job
                     ' begins with a vbLf.
                     lesinfos = My.Computer.Clipboard.GetText.Split(vbCr)
                     For Each laLigne As String In lesinfos
-                        ' Reading stops at the first empty row. Any rows after it are ignored.
-                        If laLigne = "" Then
+                        ' Reading stops at the first empty or blank row. Any rows after it are ignored.
+                        If laLigne.Trim = "" Then
                             Exit For
                         End If
                         Dim lescode() As String
                         lescode = laLigne.Split("@")
 
                         Dim leproduit As PrescriptionItem
-                        For Each leproduit In Lesproduits
-                            If leproduit.CIP13 = lescode.GetValue(2) Then 'gestion du tableau
-                                leproduit.alerte = 1 'alerte
-                            End If
-                        Next
 
                         Dim libelle As String = "0"
                         Select Case Mode
@@ -310,6 +312,17 @@ Partial Public Class Job
                         ' "0" marks an alert code with no label for the current Mode. Those rows
                         ' are skipped, while code 0 in CI mode is still shown with an empty label.
                         If libelle <> "0" Then
+                            For Each leproduit In Lesproduits
+                                If leproduit.CIP13 = lescode.GetValue(2) Then 'gestion du tableau
+                                    If Mode = "PE" Then
+                                        If leproduit.alerte = 0 Then
+                                            leproduit.alerte = -1 'précaution
+                                        End If
+                                    Else
+                                        leproduit.alerte = 1 'alerte
+                                    End If
+                                End If
+                            Next
                             lesAlertes.Add(New AlerteItem(3, CStr(lescode.GetValue(5)), CStr(lescode.GetValue(3))))
                             Dim ci As String = " * " & libelle & lescode.GetValue(5) & " (" & lescode.GetValue(3) & ")"
 
@@ -519,6 +532,9 @@ Partial Public Class Job
                     Dim lesinfos() As String
                     lesinfos = My.Computer.Clipboard.GetText.Split(vbCr)
                     For Each laLigne As String In lesinfos
+                        If laLigne.Trim = "" Then
+                            Continue For
+                        End If
                         Dim lescode() As String
                         lescode = laLigne.Split("@")
 

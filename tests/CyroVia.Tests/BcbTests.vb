@@ -137,6 +137,31 @@ Public Class BcbTests
       Assert.Contains("* COUMADEX 5 mg cp séc</i></b>" & vbCrLf & vbTab & "Dose journalière supérieure à la dose maximale de 2 comprimé par jour", J.Verif_AlertePosologieAndSurveillance(LesProduits, LesPathosDuPatient))
    End Sub
 
+   ''' <summary>A precaution for a pathology of the patient: the line is flagged -1 by the precaution check only.</summary>
+   <Fact>
+   Public Sub Precaution_MarqueeParLeSeulControleDesPrecautions()
+      Dim J As Job = Banc.BCB()
+      Banc.OuvrirPatient(1)
+      LesProduits.Clear()
+      Prescrire("3400930000069", "AMOXICILLINE GENLAB 1 g cp disp")
+      Dim Pathos As New Collection(Of PathoItem) From {New PathoItem("Insuffisance rénale chronique", "104", ePathoType.pathologie, 0)}
+      J.VerifCI_Or_Precaution(LesProduits, Pathos, "CI")
+      Assert.Equal(0, LesProduits(0).alerte)
+      J.VerifCI_Or_Precaution(LesProduits, Pathos, "PE")
+      Assert.Equal(-1, LesProduits(0).alerte)
+   End Sub
+
+   ''' <summary>A fractional age is counted in months before rounding: two and a half years is a child's 30 months.</summary>
+   <Fact>
+   Public Sub Patient_AgeFractionnaireEnMois()
+      Dim J As Job = Banc.BCB()
+      Banc.OuvrirPatient(1)
+      J.ThePatient.Age = 2.5F
+      J.Convert_PatientBCB()
+      Assert.Equal(30, J.ThePatientBCB.AgeMois)
+      Assert.Equal("E", J.ThePatientBCB.Terrain)
+   End Sub
+
    ''' <summary>With and without an allergy or contraindication: a check that finds nothing gives "0", its button disabled.</summary>
    <Theory>
    <InlineData(2, "Allergies (1);Intéractions (3);Contre-Indications (2);Posologies (2);0;Redondance (1);Incompatibilités physico-chimique (1)")>

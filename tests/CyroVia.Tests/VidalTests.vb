@@ -168,6 +168,16 @@ Public Class VidalTests
       Assert.Contains("* PARACÉTAMOL EXEMPLE 500 mg cp</i></b>" & vbCrLf & " ! Posologie", j.Verif_AlertePosologieAndSurveillance(P, LesPathosDuPatient))
    End Sub
 
+   ''' <summary>A precaution for a pathology of the patient: the line is flagged -1.</summary>
+   <Fact>
+   Sub Precaution_PourUnePathologieDuPatient()
+      Dim j As Job = Vidal()
+      OuvrirPatient(2)
+      Dim P As New Collection(Of PrescriptionItem) From {Ligne("acide acétyl")}
+      j.VerifCI_Or_Precaution(P, New Collection(Of PathoItem) From {New PathoItem("Maladie rénale chronique", "N18", ePathoType.pathologie, 0)}, "PE")
+      Assert.Equal(-1, P(0).alerte)
+   End Sub
+
    ''' <summary>Between the products and between their common names, only the interacting pair, with its risk.</summary>
    <Fact>
    Sub Interactions_EntreLesProduitsDeLOrdonnance()
