@@ -85,18 +85,17 @@ Optional BCBCIP13 As String = "") As String
         stemp = "?"
         Select Case Gbl_Module.LaBaseHAS
             Case Gbl_Module.BaseHAS.BaseVidalExpert
+                Dim Pk As DorroRo.Domain.PackList = Nothing
                 Try
-                    Dim Pk As DorroRo.Domain.PackList
                     Pk = vp.GetService(Of DorroRo.Services.PackService)().SearchByProductId(ProductId)
                     For i As Integer = 0 To Pk.Count - 1
                         ' Only the first pack is used. Its Cip13 is taken, falling back to the
-                        ' 7-digit Cip when Cip13 is empty. The list is disposed only when it has
-                        ' at least one pack, and "?" is returned when there are none.
+                        ' 7-digit Cip when Cip13 is empty. The list is always disposed, and "?"
+                        ' is returned when there is no pack.
                         stemp = Pk(i).Cip13.ToString
                         If stemp = "" Then
                             stemp = Pk(i).Cip.ToString
                         End If
-                        Pk.Dispose()
                         Exit For
                     Next i
                 Catch ex As Exception
@@ -104,6 +103,8 @@ Optional BCBCIP13 As String = "") As String
                     ' is "?" unless the first pack was already read.
                     GetProductCIP13 = stemp
                     Exit Function
+                Finally
+                    If Pk IsNot Nothing Then Pk.Dispose()
                 End Try
             Case Gbl_Module.BaseHAS.BaseBCB
                 stemp = BCBCIP13
@@ -172,9 +173,9 @@ Optional BCBCIP13 As String = "") As String
             ' Ignores the selected base and always queries Vidal. It returns "cip13;cip;" for the
             ' first pack only, or "?" when the product has no pack.
             stemp = (Pk(i).Cip13.ToString + ";" + Pk(i).Cip.ToString + ";")
-            Pk.Dispose()
             Exit For
         Next i
+        Pk.Dispose()
         GC.Collect()
         GC.WaitForPendingFinalizers()
         GetProductCIP13_7 = stemp
@@ -394,10 +395,11 @@ Optional BCBCIP13 As String = "") As String
 
                     For Each StypeComp In SElt
                         Dim SEltComp() = StypeComp.Split("@")
+                        If SEltComp.Length < 3 Then Continue For
                         StypeComp = SEltComp.GetValue(0)
                         SLibComp = SEltComp.GetValue(2)
-                        ' There is no Try here. Every line of the excipient reply needs a numeric
-                        ' field 0 and at least three "@" fields, or the exception leaves the
+                        ' There is no Try here. A line with fewer than three "@" fields is skipped;
+                        ' every other line needs a numeric field 0, or the exception leaves the
                         ' method and the items gathered so far are lost.
                         iTypeComp = CInt(StypeComp)
 
@@ -680,9 +682,8 @@ Optional BCBCIP13 As String = "") As String
 
             sTbl = elt.Split("@")
             ' Matching ignores case and the first matching line wins, returning its field 0. A
-            ' line with no "@" (for example a trailing empty line) makes sTbl(1) throw before any
-            ' later line is checked.
-            If sTbl(1).ToLower = ALib.ToLower Then
+            ' line with no "@" (for example a trailing empty line) is skipped.
+            If sTbl.Length > 1 AndAlso sTbl(1).ToLower = ALib.ToLower Then
                 GetUnitBCBFromLibelle = sTbl(0)
                 Exit Function
             End If
