@@ -110,9 +110,9 @@ Partial Public Class Job
             ' crossed, so a birth on 31 January gives 1 on 1 February.
             Me.ThePatientBCB.AgeMois = CInt(DateDiff(DateInterval.Month, CDate(Me.ThePatient.DateN), Now))
         Else
-            ' Years are rounded to a whole number before scaling, so age 4 gives 48 months. CInt
-            ' rounds halves to even, so 2.5 gives 24 and 3.5 gives 48.
-            Me.ThePatientBCB.AgeMois = CInt(Me.ThePatient.Age) * 12
+            ' Years are scaled to months before rounding, so age 4 gives 48 months and 1.5 gives
+            ' 18.
+            Me.ThePatientBCB.AgeMois = CInt(Me.ThePatient.Age * 12)
         End If
 
         'Taille
@@ -248,6 +248,7 @@ Partial Public Class Job
             Catch ex As Exception
                 ' On failure the error is shown, an empty string is returned and vp stays Nothing.
                 MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "SHAMAN liaison Vidal Expert")
+                Me.IsLoad = True
                 Return ""
             End Try
 
@@ -506,12 +507,12 @@ Partial Public Class Job
         'on ajoute les branches filles
 
         'la variable contenant le précédent arbre fils
-        Dim id1 = 0
+        Dim id1 = -1
         'on construit l'arborescence
         For index = ArboAtc.Count - 2 To 0 Step -1
             ' The loop starts at Count - 2, which leaves the root out. With ArboAtc = [L, P1, P2,
             ' R] the passes go 2, 1, 0: P2 becomes a top-level node, P1 nests under P2 and L under
-            ' P1. The first pass adds at top level because id1 starts at 0, and each later index
+            ' P1. The first pass adds at top level because id1 starts at -1, and each later index
             ' is smaller, so it nests under the node added just before.
             If id1 < index Then
                 ' Nodes are appended to whatever VidalArbo already holds, because the view is not
@@ -595,14 +596,16 @@ Partial Public Class Job
 
                     For Each ligneTab As String In tabInfoPostape
                         tabInfo = ligneTab.Split("@")
-                        ' Every line is passed on with no field-count check. Tabs, LF and CR are
+                        ' Lines with fewer than three fields are skipped. Tabs, LF and CR are
                         ' stripped from the code, and the label is upper-cased.
-                        tabCode = Trim(tabInfo.GetValue(0))
-                        tabCode = Replace(tabCode, Chr(9), "")
-                        tabCode = Replace(tabCode, Chr(10), "")
-                        tabCode = Replace(tabCode, Chr(13), "")
-                        tabinfoAncien = UCase(tabInfo.GetValue(2))
-                        GetBCB_BCBArbreFils(tabCode, tabinfoAncien, vtn)
+                        If tabInfo.Length > 2 Then
+                            tabCode = Trim(tabInfo.GetValue(0))
+                            tabCode = Replace(tabCode, Chr(9), "")
+                            tabCode = Replace(tabCode, Chr(10), "")
+                            tabCode = Replace(tabCode, Chr(13), "")
+                            tabinfoAncien = UCase(tabInfo.GetValue(2))
+                            GetBCB_BCBArbreFils(tabCode, tabinfoAncien, vtn)
+                        End If
                     Next
                 End If
 
@@ -709,7 +712,7 @@ Partial Public Class Job
         'on ajoute les branches filles
 
         'la variable contenant le précédent arbre fils
-        Dim id1 = 0
+        Dim id1 = -1
         'on construit l'arborescence
         For index = ArboAtc.Count - 2 To 0 Step -1
             ' The nesting follows the same index walk as the EPHMRA branch, but node text here is
@@ -774,7 +777,7 @@ Partial Public Class Job
                 End If
             End While
 
-            Dim id1 = 0
+            Dim id1 = -1
             ' Walking from the shortest prefix makes it the top-level node, and each longer code
             ' nests under the one before.
             For index = BCBAtcList.Count - 1 To 0 Step -1
