@@ -20,6 +20,7 @@ Public Class ModifProduit
             Formulaire.Width = LeRadVidalPrescrip.Width - 100
             Formulaire.ShowDialog()
             Formulaire.Close()
+            Formulaire.Dispose()
         End If
 
     End Sub
