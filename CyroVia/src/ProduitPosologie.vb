@@ -63,7 +63,12 @@ Partial Public Class ProduitPosologie
                     If InStr(posodeb, "cuillère") <> 0 Then
                         posodeb = Replace(posodeb, "cuillère", "cuillères")
                     ElseIf InStr(posodeb, "injection") <> 0 Then
-                        posodeb = Replace(posodeb, "injection", "injections")
+                        If InStr(posodeb, "(injection") = 0 Then
+                            posodeb = Replace(posodeb, "injection", "injections")
+                        Else
+                            posodeb = Replace(posodeb, " (", "s (", 1, 1)
+                            posodeb = Replace(posodeb, " mls", " ml")
+                        End If
                     Else
                         posodeb = posodeb & "s"
                         ' Appending "s" turns "ml" into "mls", which is undone here.
@@ -85,6 +90,9 @@ Partial Public Class ProduitPosologie
                     ' only the form itself is made plural.
                     If InStr(posodeb, "(injection") = 0 Then
                         posodeb = Replace(posodeb, "injection", "injections")
+                    Else
+                        posodeb = Replace(posodeb, " (", "s (", 1, 1)
+                        posodeb = Replace(posodeb, " mls", " ml")
                     End If
                 Else
                     posodeb = posodeb & "s"
@@ -101,10 +109,10 @@ Partial Public Class ProduitPosologie
             If CbVoie.Visible And Not CbVoie.SelectedItem Is Nothing Then
                 posodeb = posodeb & " (" & CbVoie.SelectedItem.ToString & ")"
             End If
-            If InStr(posodeb, "cuillère") <> 0 Then
+            If NumericUpDosage.Value > 1 AndAlso InStr(posodeb, "cuillère") <> 0 Then
                 posodeb = Replace(posodeb, "cuillère", "cuillères")
             End If
-            If InStr(posodeb, "unité ") <> 0 Then
+            If NumericUpDosage.Value > 1 AndAlso InStr(posodeb, "unité ") <> 0 Then
                 posodeb = Replace(posodeb, "unité", "unités")
             End If
             posodeb = Replace(posodeb, " mls", " ml")
@@ -302,11 +310,11 @@ Partial Public Class ProduitPosologie
         ' parts are kept. InStrRev gives 0 when the separator is absent, so comparing with Nothing
         ' acts as a test against 0.
         indexPuis = InStrRev(debPuis, " et ")
-        If indexPuis <> Nothing Then
+        If indexPuis <> Nothing AndAlso indexPuis > InStrRev(debPuis, vbCrLf & "<puis>") Then
             debPuis = Microsoft.VisualBasic.Left(debPuis, indexPuis - 1)
             txPosologie.Text = debPuis & " et " & posofin
             posofin = txPosologie.Text
-            debPuis = txPosologie.Text
+            debPuis = ""
         Else
             txPosologie.Text = posofin
         End If
@@ -333,7 +341,7 @@ Partial Public Class ProduitPosologie
         'Calcul de la dose totale en 24H
         If InStr(txPosologie.Text, "<puis>") <> 0 Then
             If GroupDosage.Visible Then
-                DoseCalcJ = NumericUpDosage.Value
+                DoseCalcJ = CalculDoseJ(NumericUpDosage.Value.ToString)
                 Dim sauvQuand As String = Quand
                 Dim tempRepas As String = Repas
                 Dim monPos() As String
@@ -394,11 +402,11 @@ Partial Public Class ProduitPosologie
                     ' Fractions are handled apart because CDbl cannot convert text such as "1/2".
                     Select Case Opt4.Tag.ToString
                         Case "1/4"
-                            DoseCalcJ = 0.25 * NumericUpDosageLibre.Value
+                            DoseCalcJ = 0.25 * CalculDoseJ("1") * NumericUpDosageLibre.Value
                         Case "1/2"
-                            DoseCalcJ = 0.5 * NumericUpDosageLibre.Value
+                            DoseCalcJ = 0.5 * CalculDoseJ("1") * NumericUpDosageLibre.Value
                         Case "3/4"
-                            DoseCalcJ = 0.75 * NumericUpDosageLibre.Value
+                            DoseCalcJ = 0.75 * CalculDoseJ("1") * NumericUpDosageLibre.Value
                         Case Else
                             NumericUpDosage.Value = NumericUpDosageLibre.Value * CDbl(Opt4.Tag.ToString)
                     End Select

@@ -107,6 +107,19 @@ Public Class PosologieTests
       End Using
    End Sub
 
+   ''' <summary>A second step after "Puis", joined by " et ": the first step and its "puis" are written once.</summary>
+   <Fact>
+   Sub EtapeSuivante_JointeParEt()
+      Using f = Ouvrir()
+         Construire(f)
+         f.Button21_Click(f.Button21, EventArgs.Empty)
+         f.txPosologie.Text &= "1 comprimé le soir et "
+         f.Quand_Click(f.BQuand2, EventArgs.Empty)
+         Assert.StartsWith(Texte & vbCrLf & "<puis>" & vbCrLf & "1 comprimé le soir et ", f.txPosologie.Text)
+         Assert.Equal(1, Split(f.txPosologie.Text, "<puis>").Length - 1)
+      End Using
+   End Sub
+
    ''' <summary>The posology in words, as the save writes it when asked: a decimal dose of two digits.</summary>
    <Fact>
    Sub PosologieEnLettre_NombreDecimal()
