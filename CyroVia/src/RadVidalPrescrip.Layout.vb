@@ -249,6 +249,8 @@ Partial Public Class RadVidalPrescrip
                 Charger_PathoList()
                 Patient_Affiche()
                 txMed.Select()
+            Else
+                RadDock1.Visible = True
             End If
         End If
 
@@ -340,8 +342,8 @@ Partial Public Class RadVidalPrescrip
         If VoletPatient.Height < LabelProfilTherapeutique.Top + LabelProfilTherapeutique.Height + 200 Then
             VoletPatient.Height = LabelProfilTherapeutique.Top + LabelProfilTherapeutique.Height + 200
         End If
-        ' With VoletPatient 520, Top 300 and Height 20, this gives 520 - 300 + 20 = 240.
-        DataGridPathoList.Height = VoletPatient.Height - LabelProfilTherapeutique.Top + LabelProfilTherapeutique.Height
+        ' With VoletPatient 520, Top 300 and Height 20, this gives 520 - (300 + 20) = 200.
+        DataGridPathoList.Height = VoletPatient.Height - (LabelProfilTherapeutique.Top + LabelProfilTherapeutique.Height)
         DataGridPathoList.Width = TabPatient.Width
         DataGridEnCours.Left = 0
         ' The grid fills the pane below BtSel, less 100 px. With BtSel bottom at 140 and pane 520,
