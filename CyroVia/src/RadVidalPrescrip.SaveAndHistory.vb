@@ -324,15 +324,16 @@ Partial Public Class RadVidalPrescrip
                   FPosologieProduit.BValid.DialogResult = DialogResult.OK
                   ' Cancelling leaves the whole handler at once. Later selected rows are not
                   ' processed and the refresh below does not run.
-                  If (FPosologieProduit.ShowDialog) <> Windows.Forms.DialogResult.OK Then
+                  Dim ResultatPoso As Windows.Forms.DialogResult = FPosologieProduit.ShowDialog
+                  FPosologieProduit.Dispose()
+                  If ResultatPoso <> Windows.Forms.DialogResult.OK Then
 
                       Exit Sub
                   End If
               Else
                   ' Padding with six separators guarantees fields 0 to 5 exist even for a short
                   ' stored value, e.g. "A;B" becomes "A;B;;;;;;" and fields 2 to 5 read as "".
-                  RowBULK = RowBULK + ";;;;;;"
-                  lesPartiesProfil = RowBULK.Split(";")
+                  lesPartiesProfil = (RowBULK + ";;;;;;").Split(";")
 
                   Quand = lesPartiesProfil(1)
                   Repas = lesPartiesProfil(2)
