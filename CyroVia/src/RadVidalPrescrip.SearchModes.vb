@@ -108,6 +108,7 @@ Partial Public Class RadVidalPrescrip
         End If
 
         Produit.Close()
+        Produit.Dispose()
     End Sub
 
     Sub TraiterPosologieAncienne(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -196,6 +197,7 @@ Partial Public Class RadVidalPrescrip
 
 
         End If
+        FPosologieProduit.Dispose()
 
 
     End Sub
@@ -548,6 +550,7 @@ Partial Public Class RadVidalPrescrip
 
 
         ' Column 0 holds the ATC code, searched in "ATC" mode.
+        If DataGridATC.CurrentRow Is Nothing Then Exit Sub
         ss = DataGridATC(0, DataGridATC.CurrentRow.Index).Value.ToString
 
         Charger_MedListDataSet("", ss, 0, "ATC")
@@ -565,6 +568,7 @@ Partial Public Class RadVidalPrescrip
 
                 e.SuppressKeyPress = True
 
+                If DataGridATC.CurrentRow Is Nothing Then Exit Sub
                 ss = DataGridATC(0, DataGridATC.CurrentRow.Index).Value.ToString
 
                 Charger_MedListDataSet("", ss, 0, "ATC")
