@@ -207,6 +207,8 @@ Partial Public Class RadVidalPrescrip
                         Info.Text = NomProduit & " - [SMR / ASMR]"
 
                         Info.ShowDialog(Me)
+                        Info.Dispose()
+                        FontBold.Dispose()
                     Case BaseHAS.BaseBCB
                         Dim html As String()
                         Dim urlSMR As String
@@ -236,6 +238,7 @@ Partial Public Class RadVidalPrescrip
                             NewForm.Width = CInt(Me.Width / 2)
 
                             NewForm.ShowDialog(Me)
+                            NewForm.Dispose()
                         End If
                     Case Else
                 End Select
@@ -532,7 +535,7 @@ Partial Public Class RadVidalPrescrip
         Dim position As Integer
         position = LesProduits.IndexOf(CurItem)
         ' The last item stays where it is.
-        If position >= LesProduits.Count - 1 Then Exit Sub
+        If position < 0 OrElse position >= LesProduits.Count - 1 Then Exit Sub
         LesProduits.Move(position, position + 1)
         PrescripView1.MedListBox.UpdateLayout()
         PrescripView1.MedListBox.SelectedItem = Nothing
@@ -554,11 +557,10 @@ Partial Public Class RadVidalPrescrip
             End Select
 
             RTFAdmin.Text = ""
-            Dim FontNormal As System.Drawing.Font
-            Dim fontBold As Drawing.Font
-            FontNormal = New Drawing.Font(RTFAdmin.Font.Name, RTFAdmin.Font.Size, Drawing.FontStyle.Regular)
+            ' The two fonts are made once per screen and kept, as the text box paints with them.
+            Static FontNormal As New Drawing.Font(RTFAdmin.Font.Name, RTFAdmin.Font.Size, Drawing.FontStyle.Regular)
             ' The bold font is the base font enlarged by two points.
-            fontBold = New Drawing.Font(RTFAdmin.Font.Name, RTFAdmin.Font.Size + 2, Drawing.FontStyle.Bold)
+            Static fontBold As New Drawing.Font(RTFAdmin.Font.Name, RTFAdmin.Font.Size + 2, Drawing.FontStyle.Bold)
             ' Nom Prenom
             RTFAdmin.Select(i, 0)
             RTFAdmin.SelectionAlignment = HorizontalAlignment.Center
