@@ -343,7 +343,7 @@ Partial Public Class RadVidalPrescrip
                     End If
 
                     Indication2 = SomeRow("INDICATION").ToString
-                    ALD = SomeRow("ALD")
+                    ALD = Math.Abs(CInt(SomeRow("ALD")))
                     DT.Rows.Add(ProductID, DCINom, Poso, BULK, DATEF, False, NumCompteur, CIP13, Chronique, Indication2, ALD)
                 End If
             End If
@@ -546,7 +546,9 @@ Partial Public Class RadVidalPrescrip
                     FPosologieProduit.BValid.DialogResult = System.Windows.Forms.DialogResult.OK
                     ' Cancelling leaves the handler at once: no later ticked row is processed, and
                     ' the prescription list is neither rebound nor verified.
-                    If FPosologieProduit.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then
+                    Dim ResultatPoso As System.Windows.Forms.DialogResult = FPosologieProduit.ShowDialog()
+                    FPosologieProduit.Dispose()
+                    If ResultatPoso <> System.Windows.Forms.DialogResult.OK Then
                         Exit Sub
                     End If
                     ' Valid has added the line with the posology just built.
@@ -554,8 +556,7 @@ Partial Public Class RadVidalPrescrip
                 Else
                     ' Padding with six semicolons gives at least seven fields, so indices 1 to 5
                     ' exist even for a short string: "X" splits into "X" and six empty fields.
-                    OrigineBulk = OrigineBulk + ";;;;;;"    'To avoid errors messages later
-                    posoDecomp = OrigineBulk.Split(";"c)
+                    posoDecomp = (OrigineBulk + ";;;;;;").Split(";"c)    'To avoid errors messages later
                     Quand = posoDecomp(1)
                     Repas = posoDecomp(2)
                     Duree = posoDecomp(3)

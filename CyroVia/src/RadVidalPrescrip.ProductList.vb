@@ -217,7 +217,7 @@ Partial Public Class RadVidalPrescrip
                 dci = ""
                 originepres = ""
                 icons = ""
-                Ald = CInt(dr.Item("ALD"))
+                Ald = Math.Abs(CInt(dr.Item("ALD")))
 
                 If FromDCI Then
                     IdProduit = CInt(cip13.Replace("DCI", ""))
