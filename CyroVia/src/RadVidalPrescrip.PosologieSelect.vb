@@ -79,9 +79,7 @@ Partial Public Class RadVidalPrescrip
             End If
             ' Padding guarantees at least six fields, so DataArray(4) and DataArray(5) exist even
             ' when the posology string holds fewer.
-            BulkPosologie = BulkPosologie & ";;;;;;"
-
-            DataArray = BulkPosologie.Split(";"c)
+            DataArray = (BulkPosologie & ";;;;;;").Split(";"c)
             Quand = DataArray(1)
             Repas = DataArray(2)
             Duree = DataArray(3)

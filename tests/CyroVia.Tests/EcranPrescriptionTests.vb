@@ -57,6 +57,15 @@ Public Class EcranPrescriptionTests
       Assert.Contains("WARFARINE EXEMPLE 5 mg cp sécable", CheckInteractionPrescrip(LesProduits, True))
    End Sub
 
+   ''' <summary>A posology picked in the product's menu: the line keeps the posology as the menu holds it, to be saved.</summary>
+   <Fact>
+   Sub PosologieDuMenu_LaLigneGardeSaPosologie()
+      Vidal()
+      LesProduits.Clear()
+      Prescrire(Aspirine, GblShLAP.GetProductName(201), ProduitId:=201)
+      Assert.Equal("1;10100000;000;J10;;", LesProduits.Single.bulk)
+   End Sub
+
    ''' <summary>
    ''' "Reprendre la dernière prescription": today's saved line comes back as its own product, whatever was picked last,
    ''' so that the allergy check names it.
