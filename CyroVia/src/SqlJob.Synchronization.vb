@@ -221,9 +221,9 @@ Partial Public Class SqlJob
                         For j = 0 To RS_CORR_Local.Tables(0).Columns.Count - 1
                             If LCase(RS_CORR_Local.Tables(0).Columns(j).ColumnName) = "cleoutil" Then
                                 CleOutilFichier = RS_CORR_Local.Tables(0).Rows(0).Item(j).ToString
-                                ' CleOutil picks the folder and extension. 0 gives .ss, -1 gives
-                                ' .tif, and -3, -5, -8 and -19 give .doc in the document folders.
-                                ' -4 gives .tif, -11 .pdf and -12 .png in the numerique folders.
+                                ' CleOutil picks the folder and extension. 0 gives .ss, and
+                                ' -3, -5, -8 and -19 give .doc in the document folders.
+                                ' -1 and -4 give .tif, -11 .pdf and -12 .png in the numerique folders.
                                 ' Any other value, -33 included, leaves both paths empty and no
                                 ' file is copied.
                                 Select Case CleOutilFichier
@@ -231,8 +231,8 @@ Partial Public Class SqlJob
                                         fichierCourant = PathDocLocal + "\" + compteurpat + ".ss"
                                         file = PathDocServeur + "\" + compteurpat + ".ss"
                                     Case "-1"
-                                        fichierCourant = PathDocLocal + "\" + compteurpat + ".tif"
-                                        file = PathDocServeur + "\" + compteurpat + ".tif"
+                                        fichierCourant = PathNumeriqueLocal + "\" + compteurpat + ".tif"
+                                        file = PathNumeriqueServeur + "\" + compteurpat + ".tif"
                                     Case "-3"
                                         fichierCourant = PathDocLocal + "\" + compteurpat + ".doc"
                                         file = PathDocServeur + "\" + compteurpat + ".doc"
@@ -343,8 +343,8 @@ Partial Public Class SqlJob
                                         fichierCourant = PathDocLocal + "\" + compteurpat + ".ss"
                                         file = PathDocServeur + "\" + compteurpat + ".ss"
                                     Case "-1"
-                                        fichierCourant = PathDocLocal + "\" + compteurpat + ".tif"
-                                        file = PathDocServeur + "\" + compteurpat + ".tif"
+                                        fichierCourant = PathNumeriqueLocal + "\" + compteurpat + ".tif"
+                                        file = PathNumeriqueServeur + "\" + compteurpat + ".tif"
                                     Case "-3"
                                         fichierCourant = PathDocLocal + "\" + compteurpat + ".doc"
                                         file = PathDocServeur + "\" + compteurpat + ".doc"
@@ -471,8 +471,8 @@ Partial Public Class SqlJob
                                         fichierCourant = PathDocLocal + "\" + compteurpat + ".ss"
                                         file = PathDocServeur + "\" + compteurpat + ".ss"
                                     Case "-1"
-                                        fichierCourant = PathDocLocal + "\" + compteurpat + ".tif"
-                                        file = PathDocServeur + "\" + compteurpat + ".tif"
+                                        fichierCourant = PathNumeriqueLocal + "\" + compteurpat + ".tif"
+                                        file = PathNumeriqueServeur + "\" + compteurpat + ".tif"
                                     Case "-3"
                                         fichierCourant = PathDocLocal + "\" + compteurpat + ".doc"
                                         file = PathDocServeur + "\" + compteurpat + ".doc"
@@ -868,6 +868,7 @@ InsertDoc:
             Call ExecuteSQL(ServeurLocal, LaBase, requete, 1800)
 
             requete = "UPDATE  ACTIONPOMR  Set CleDoc = " & rs_shaman.Tables(0).Rows(0).Item(0).ToString & " WHERE Action In (1,2) AND CleDOC = " & rst_num_deleted(0).ToString & ";"
+            Call ExecuteSQL(ServeurLocal, LaBase, requete, 1800)
             ' DIAGPOMR rows keyed on the old local document counter are re-pointed to the master
             ' id.
             requete = "UPDATE  DIAGPOMR  Set ClePOMR = " & rs_shaman.Tables(0).Rows(0).Item(0).ToString & " WHERE ClePOMR = " & rst_num_deleted(0).ToString & ";"
