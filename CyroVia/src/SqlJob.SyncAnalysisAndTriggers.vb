@@ -29,6 +29,7 @@ Partial Public Class SqlJob
         Dim StringServeur As String = GetMDBConnectionString(FichierBaseServeur)
         Dim Stringlocal As String = GetMDBConnectionString(FichierBaseLocal)
         'Connexion a la base en fonction de la chaine de connexion
+        Try
         ConnexionServeur.ConnectionString = StringServeur
         ConnexionServeur.Open()
         ConnexionLocal.ConnectionString = Stringlocal
@@ -188,9 +189,9 @@ Partial Public Class SqlJob
                         ' 'W' keeps a later invoice from matching the same line again when its old
                         ' number equals a number already handed out. Example: local 40 becomes 95,
                         ' and another local invoice 95 must not pick that line up.
+                        ourecordset.Update()
                         strSQL = "UPDATE E" & Year(tablevolante.Fields("datefacture").Value.ToString) & " SET JOURNAL = 'W', NUMFACTURE = " & ourecordset.Fields("Compteur").Value.ToString & " WHERE NUMFACTURE = " & tablevolante.Fields("Compteur").Value.ToString & " AND JOURNAL = 'R';"
                         ConnexionLocal.Execute(strSQL)
-                        ourecordset.Update()
                         ourecordset.Close()
                         tablevolante.MoveNext()
                     End While
@@ -356,6 +357,10 @@ Partial Public Class SqlJob
         ' on écrase le MDB local par le mdb distant
         My.Computer.FileSystem.CopyFile(FichierBaseServeur, FichierBaseLocal, True)
         Return "Synchronisation des <" & Typedonnées & ">  réalisée !"
+        Finally
+            If ConnexionServeur.State <> ObjectStateEnum.adStateClosed Then ConnexionServeur.Close()
+            If ConnexionLocal.State <> ObjectStateEnum.adStateClosed Then ConnexionLocal.Close()
+        End Try
     End Function
     Public Function SQLCopierTable(ByVal Serveur As String, ByVal Base As String, ByVal Table As String, ByVal ToBase As String, ByVal ToTable As String, ByVal NoData As Boolean) As Integer
         Dim Chaine As String
@@ -400,7 +405,7 @@ Partial Public Class SqlJob
 
         For Each drSource In table.Rows
             ' Récupère le nom du serveur  et le names du SGBD  
-            retour.Add(drSource(0).ToString & "\" & drSource(1).ToString & "|" & drSource(2).ToString & "|" & drSource(3).ToString)
+            retour.Add(drSource(0).ToString & If(drSource(1).ToString = "", "", "\" & drSource(1).ToString) & "|" & drSource(2).ToString & "|" & drSource(3).ToString)
         Next
         Return retour
     End Function
@@ -457,13 +462,13 @@ Partial Public Class SqlJob
         MaChaine &= vbNewLine & "AS "
         MaChaine &= vbNewLine & "SET NOCOUNT ON "
         MaChaine &= vbNewLine & "UPDATE [XXUPDATE] SET [LastEditDate] = GETUTCDATE() FROM inserted WHERE inserted.[" & ChampGuid & "] = [XXUPDATE].[UUGUID] AND [XXUPDATE].[NOMTABLE] = '" & Latable & "' "
-        ' @@ROWCOUNT counts the rows changed by the UPDATE just above. The insert runs only when
-        ' no tracking row matched.
-        MaChaine &= vbNewLine & "IF @@ROWCOUNT = 0 "
+        ' The insert runs only for the changed rows that no tracking row matched in the UPDATE
+        ' just above.
+        MaChaine &= vbNewLine & "IF EXISTS (SELECT 1 FROM inserted WHERE NOT EXISTS (SELECT 1 FROM [XXUPDATE] WHERE [XXUPDATE].[UUGUID] = inserted.[" & ChampGuid & "] AND [XXUPDATE].[NOMTABLE] = '" & Latable & "')) "
         MaChaine &= vbNewLine & "BEGIN"
         MaChaine &= vbNewLine & "  INSERT INTO [XXUPDATE]"
         MaChaine &= vbNewLine & "  ([UUGUID], LastEditDate,[NOMTABLE])"
-        MaChaine &= vbNewLine & "  SELECT [" & ChampGuid & "],GETUTCDATE(), '" & Latable & "' FROM inserted"
+        MaChaine &= vbNewLine & "  SELECT [" & ChampGuid & "],GETUTCDATE(), '" & Latable & "' FROM inserted WHERE NOT EXISTS (SELECT 1 FROM [XXUPDATE] WHERE [XXUPDATE].[UUGUID] = inserted.[" & ChampGuid & "] AND [XXUPDATE].[NOMTABLE] = '" & Latable & "')"
         MaChaine &= vbNewLine & "END"
         ExecuteSQL(ServeurSQL, Labase, MaChaine, 1800)
     End Sub

@@ -1,7 +1,7 @@
 ' Stand-in for ADODB (Microsoft ActiveX Data Objects, a COM library), which cannot be had here: no COM.
 ' Only SqlJob*.vb use it, and nothing in the program reaches SqlJob; this is the compile surface of what
 ' SqlJob calls: opening, executing, reading fields and writing say that ADODB is not available; EOF is
-' True, and MoveNext, MoveFirst and Close do nothing.
+' True, State is closed, and MoveNext, MoveFirst and Close do nothing.
 Namespace Global.ADODB
 
     Public Enum SchemaEnum
@@ -20,6 +20,10 @@ Namespace Global.ADODB
         adLockOptimistic = 3
     End Enum
 
+    Public Enum ObjectStateEnum
+        adStateClosed = 0
+    End Enum
+
     Friend Module Absent
         Friend Function Erreur() As Exception
             Return New NotSupportedException("ADODB (COM) n'est pas disponible sur cette machine.")
@@ -28,6 +32,7 @@ Namespace Global.ADODB
 
     Public Class Connection
         Public Property ConnectionString As String
+        Public ReadOnly Property State As Integer
         Public Sub Open()
             Throw Erreur()
         End Sub
