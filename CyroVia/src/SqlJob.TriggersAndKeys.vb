@@ -263,7 +263,7 @@ Partial Public Class SqlJob
                     Case Else
                         Leschamps = LCase(ListToString(GetLesColonnes(ServeurSQL, Labase, Lestables(0)), ","))
                         sCleTable = GetCleTable(ServeurSQL, Labase, Lestables(0))
-                        If sCleTable = "" And InStr(Leschamps, "compteur") <> 0 Then
+                        If sCleTable = "" And InStr(Leschamps, "[compteur]") <> 0 Then
                             ' on arrive car c'etait pas remonté comme clefs primaire
                             LaRequette = "ALTER TABLE [dbo].[" & Lestables(0) & "] WITH NOCHECK ADD CONSTRAINT [PK_" & Lestables(0) & "] PRIMARY KEY  CLUSTERED ([compteur]) on [PRIMARY]"
                             ExecuteSQL(ServeurSQL, Labase, LaRequette, 1800)
@@ -445,13 +445,13 @@ Partial Public Class SqlJob
     ''' </summary>
     Public Function Identifier_ServeurAndLaBase(ByVal OdbcName As String) As String
         Dim Cle As Microsoft.Win32.RegistryKey
-        Cle = My.Computer.Registry.LocalMachine.OpenSubKey("Software").OpenSubKey("ODBC").OpenSubKey("ODBC.INI").OpenSubKey(OdbcName)
         Dim ServeurEtBase As String = ""
-        Cle = My.Computer.Registry.LocalMachine.OpenSubKey("Software").OpenSubKey("ODBC").OpenSubKey("ODBC.INI").OpenSubKey(OdbcName)
+        Cle = My.Computer.Registry.LocalMachine.OpenSubKey("Software\ODBC\ODBC.INI\" & OdbcName)
         If Cle IsNot Nothing Then
             If Not (Cle.GetValue("Server") Is Nothing Or Cle.GetValue("DataBase") Is Nothing) Then
                 ServeurEtBase = Cle.GetValue("Server").ToString & ";" & Cle.GetValue("DataBase").ToString & ";"
             End If
+            Cle.Close()
         End If
         Return ServeurEtBase
     End Function
@@ -530,7 +530,11 @@ Partial Public Class SqlJob
         DataSetchker = GetDataSet(Serveurmaitre, LaBase, LaRequette)
         For i = 0 To DataSetchker.Tables(0).Rows.Count - 1
             Ligne = DataSetchker.Tables(0).Rows(i)
-            LaDate = Ligne.Item(0).ToString
+            If TypeOf Ligne.Item(0) Is DateTime Then
+                LaDate = CDate(Ligne.Item(0)).ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture)
+            Else
+                LaDate = Ligne.Item(0).ToString
+            End If
         Next
         DataSetchker.Dispose()
         Return LaDate
@@ -554,7 +558,11 @@ Partial Public Class SqlJob
         DataSetchker = GetDataSet(ServeurMaitre, LaBase, LaRequette)
         For i = 0 To DataSetchker.Tables(0).Rows.Count - 1
             Ligne = DataSetchker.Tables(0).Rows(i)
-            LaDate = Ligne.Item(0).ToString
+            If TypeOf Ligne.Item(0) Is DateTime Then
+                LaDate = CDate(Ligne.Item(0)).ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture)
+            Else
+                LaDate = Ligne.Item(0).ToString
+            End If
         Next
         DataSetchker.Dispose()
 
