@@ -69,6 +69,7 @@ Partial Public Class SqlJob
 
         LSynchro.Items.Add("Fin Vérif SynchroDB : (" & CountRowAll.ToString() & " events ajoutés) " & Date.Now.ToString)
         JournalSynchro.WriteEntry("Fin Vérif SynchroDB : (" & CountRowAll.ToString() & " events ajoutés) " & DateTime.Now.ToString(), EventLogEntryType.Information)
+        JournalSynchro.Dispose()
         SynchroJob_VerifLost = CStr(CountRowAll)
     End Function
 
