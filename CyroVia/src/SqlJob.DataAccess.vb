@@ -188,11 +188,12 @@ Partial Public Class SqlJob
 
         Try
             requete.Prepare()
-            ' Stays 0 when execution fails, so a failure looks like zero rows changed.
+            ' Stays 0 when execution fails, and the error is shown.
             ' ExecuteNonQuery returns -1 when SET NOCOUNT ON hides the count.
             RowsAffected = requete.ExecuteNonQuery()
 
         Catch ex As Exception
+            MsgBox(ex.Message.ToString, MsgBoxStyle.Exclamation, LaRequete)
         End Try
 
 
@@ -266,6 +267,7 @@ Partial Public Class SqlJob
         Catch ex As Exception
             MsgBox(ex.Message.ToString, MsgBoxStyle.Exclamation, "sp_pkeys")
         End Try
+        connection.Close()
 
         Return cle
 
@@ -303,6 +305,7 @@ Partial Public Class SqlJob
         Catch ex As Exception
             MsgBox(ex.Message.ToString, MsgBoxStyle.Exclamation, query)
         End Try
+        connection.Close()
 
         Return cols
 
@@ -404,6 +407,7 @@ Partial Public Class SqlJob
         Catch ex As Exception
             MsgBox(ex.Message.ToString, MsgBoxStyle.Exclamation, query)
         End Try
+        connection.Close()
 
         Return DTblesr
 
@@ -436,6 +440,7 @@ Partial Public Class SqlJob
         Catch ex As Exception
             MsgBox(ex.Message.ToString, MsgBoxStyle.Exclamation, query)
         End Try
+        connection.Close()
 
         Return DTbles
 
@@ -466,6 +471,7 @@ Partial Public Class SqlJob
         Catch ex As Exception
             MsgBox(ex.Message.ToString, MsgBoxStyle.Exclamation, query)
         End Try
+        connection.Close()
 
         Return results
 
@@ -495,6 +501,7 @@ Partial Public Class SqlJob
         Catch ex As Exception
             MsgBox(ex.Message.ToString, MsgBoxStyle.Exclamation, query)
         End Try
+        connection.Close()
 
         Return results
 
@@ -522,6 +529,7 @@ Partial Public Class SqlJob
         Catch ex As Exception
             MsgBox(ex.Message.ToString, MsgBoxStyle.Exclamation, "select name from sys.servers where is_linked <> 0")
         End Try
+        connection.Close()
 
         Return results
 
