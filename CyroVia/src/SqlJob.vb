@@ -33,6 +33,8 @@ Partial Public Class SqlJob
             ProgBar.Value = ProgBar.Value + 1
             ProgBar.Refresh()
             'Recup de la création sql de la table
+            LeChampCle = ""
+            CreationT = ""
             If TableSQLExists(Serveur, LaBase, LaTable) = False Then
                 Txt = MDB_Table_To_ScriptSQL(LeFichier, LaTable)
                 CreationT = Replace(Txt, "IDENTITY(1,1)", "")
@@ -40,7 +42,7 @@ Partial Public Class SqlJob
                 CreationT = Replace(CreationT, "PK_" & LCase(LaTable), "PK_" & LaTable & "_RAW")
                 ExecuteSQL_IntegratedSecurity(Serveur, LaBase, Txt, 1800)
 
-                If InStr(UCase(Txt), "COMPTEUR") <> 0 Then
+                If InStr(UCase(Txt), "[COMPTEUR]") <> 0 Then
                     LeChampCle = "compteur"
                 Else
                     Select Case LaTable
@@ -230,6 +232,7 @@ Partial Public Class SqlJob
 
         Dec = 0
         Switch_TriggersAndKeys(Serveur, Base, 0)
+        Try
 
         LesTables = GetTablesandRecord(Serveur, Base)
 
@@ -248,7 +251,7 @@ Partial Public Class SqlJob
                         'on crée la table si existe pas
                         EstCree = TableSQLExists(Serveur, Base & "_ARCHIVE", Word(0))
 
-                        If Efface < 100 Then Exit For
+                        If Efface < 100 Then Continue For
                         Txt = " SELECT MIN(Compteur) FROM " & Word(0) & ";"
                         Log = GetDataSet(Serveur, Base, Txt)
                         If Log.Tables(0).Rows.Count <> 0 Then
@@ -312,8 +315,10 @@ Partial Public Class SqlJob
             End Select
 
         Next
+        Finally
         'REactivation des index
         Switch_TriggersAndKeys(Serveur, Base, 1)
+        End Try
         LLog.Items.Add("-> & " & DateTime.Now.ToString & " > Archivage de la base réalisé !")
         LLog.Refresh()
 
@@ -330,6 +335,7 @@ Partial Public Class SqlJob
     Public Sub ZipFile(ByVal filename As String, ByVal zipfilename As String, ByVal WithPath As Boolean)
         Dim crc As New Crc32
         Dim objZipOutputStream As New ZipOutputStream(File.Create(zipfilename))
+        Try
         Dim objFS As System.IO.FileStream
         Dim objZipEntry As ZipEntry
         Dim myBytes() As Byte
@@ -349,12 +355,15 @@ Partial Public Class SqlJob
         objZipOutputStream.PutNextEntry(objZipEntry)
         objZipOutputStream.Write(myBytes, 0, myBytes.Length)
         objZipOutputStream.Finish()
+        Finally
         objZipOutputStream.Close()
+        End Try
     End Sub
 
     Public Sub UnZipFile(ByVal zipfilename As String, ByVal extractdir As String)
         Dim objStream As FileStream = Nothing
         Dim objZipInputStream As New ZipInputStream(New FileStream(zipfilename, FileMode.Open, FileAccess.Read))
+        Try
         Dim objZipEntry As ZipEntry = objZipInputStream.GetNextEntry()
 
         If Not Directory.Exists(extractdir) Then
@@ -373,7 +382,7 @@ Partial Public Class SqlJob
                 If Not Directory.Exists(Dossier) Then
                     Directory.CreateDirectory(Dossier)
                 End If
-                objStream = New FileStream(Cible, FileMode.OpenOrCreate, FileAccess.Write)
+                objStream = New FileStream(Cible, FileMode.Create, FileAccess.Write)
                 Dim buffer(4096) As Byte
                 Dim Size As Integer = objZipInputStream.Read(buffer, 0, 4096)
                 While Size > 0
@@ -388,8 +397,10 @@ Partial Public Class SqlJob
                 objZipEntry = Nothing
             End Try
         End While
+        Finally
         If Not objZipInputStream Is Nothing Then objZipInputStream.Close()
         If Not objStream Is Nothing Then objStream.Close()
+        End Try
     End Sub
 
     Private Function CheminExtraction(ByVal baseDir As String, ByVal entryName As String) As String
