@@ -313,6 +313,9 @@ Partial Public Class Job
                                     If Lesproduits(j).unitdosage = "" Then
                                         vUnitID = Lesproduits(j).unitID
                                     Else
+                                        ' With no label matched below, the line is checked with no
+                                        ' unit (0).
+                                        vUnitID = 0
                                         vRetour = BCB32.UnitesPrisesProduit_Bcb(Lesproduits(j).CIP13, "", "")
 
                                         If vRetour >= 0 Then

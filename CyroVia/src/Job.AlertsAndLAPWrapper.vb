@@ -197,7 +197,9 @@ Partial Public Class Job
 
                     If Lesproduits.Item(i).unitdosage = "" Then
                     End If
-                    Dim CodeUnitdosage As Integer
+                    ' Set for each line: with no label matched below, the line is checked with
+                    ' no unit (0).
+                    Dim CodeUnitdosage As Integer = 0
                     If Lesproduits.Item(i).unitdosage <> "" Then
                         ' BCB32 hands its result back as clipboard text, so the clipboard must be
                         ' read right after each BCB32 call, before the next call replaces it.

@@ -175,4 +175,18 @@ Public Class BcbTests
       Assert.Contains("<strong>COUMADEX 5 mg cp séc</strong><BR>Dose journalière supérieure", Posologies)
    End Sub
 
+   ''' <summary>A line whose unit label is not found is checked with no unit, not with the unit of the line before, in both posology checks.</summary>
+   <Fact>
+   Public Sub AlertesHTML_PosologieSansLUniteDeLaLignePrecedente()
+      Dim J As Job = Banc.BCB()
+      Banc.OuvrirPatient(1)
+      LesProduits.Clear()
+      Prescrire("3400930000076", "OMEPRAX 20 mg gél")
+      LesProduits(0).unitdosage = "gélule"
+      Prescrire(Morphal, "MORPHAL 10 mg gél LP", 2)
+      LesProduits(1).unitdosage = "comprimé"
+      Assert.Equal("0;0;0;0;0;0;0;;;", J.Verif_AlerteHTML(LesProduits, LesPathosDuPatient, "0;0;0;1;0;0;0;;;"))
+      Assert.DoesNotContain("MORPHAL", J.Verif_AlertePosologieAndSurveillance(LesProduits, LesPathosDuPatient))
+   End Sub
+
 End Class
