@@ -382,6 +382,7 @@ Partial Public Class RadVidalPrescrip
                 ' Suppressing the key stops the grid from moving to the next row before the
                 ' current one is selected.
                 e.SuppressKeyPress = True
+                If DataGridMedList.CurrentRow Is Nothing Then Exit Sub
                 Dim ProdID As Integer
                 ProdID = DataGridMedList(0, DataGridMedList.CurrentRow.Index).Value
                 SelectionnerProduit()
