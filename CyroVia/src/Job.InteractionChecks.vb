@@ -17,7 +17,7 @@ Partial Public Class Job
 
     ''' <summary>
     ''' Returns one alert per line joined with CrLf, or "" when nothing is found, the list is empty,
-    ''' or the BCB call fails.
+    ''' or the BCB call fails. An error on the way is shown in a message.
     ''' </summary>
     Public Function Verif_Interactions(ByVal Lesproduits As System.Collections.ObjectModel.Collection(Of PrescriptionItem), ByVal LesPathos As System.Collections.ObjectModel.Collection(Of PathoItem)) As String
         Dim lesAlertReturn As New List(Of String)
@@ -137,7 +137,7 @@ Partial Public Class Job
                     End If
 
                 Catch ex As Exception
-
+                    MsgBox(ex.Message.ToString, MsgBoxStyle.Critical, "Verif_Interactions Erreur BCB")
                 End Try
         End Select
 
