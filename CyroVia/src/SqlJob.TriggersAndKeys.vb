@@ -457,9 +457,9 @@ Partial Public Class SqlJob
     End Function
 
     ''' <summary>
-    ''' Runs on Source and pushes rows whose KeyField value is missing on Destination. Destination
-    ''' is reached by a four-part name, so it must be a linked server on Source. The column list
-    ''' comes from Source.
+    ''' Runs on Destination and pulls the Source rows whose KeyField value is missing there. Source
+    ''' is reached by a four-part name, so it must be a linked server on Destination, because
+    ''' IDENTITY_INSERT takes no four-part name. The column list comes from Source.
     ''' </summary>
     Public Function Synchro_Table(ByVal Destination As String, ByVal Source As String, ByVal Labase As String, ByVal LaTable As String, ByVal KeyField As String) As Object
         Dim Connect As String
@@ -472,17 +472,17 @@ Partial Public Class SqlJob
 
         Dim Requete As String
 
-        Connect = "[" & Destination & "].[" & Labase & "].[dbo].[" & LaTable & "]"
+        Connect = "[" & Labase & "].[dbo].[" & LaTable & "]"
 
         ' IDENTITY_INSERT keeps the source key values. SQL Server allows it on only one table per
         ' session.
         Requete = "SET IDENTITY_INSERT " & Connect & " ON" & vbCrLf
         Requete = Requete & "Insert INTO " & Connect & "(" & Leschamps & ")"
-        Requete = Requete & " select " & Leschamps & " FROM [" & Labase & "].[dbo]." & LaTable
+        Requete = Requete & " select " & Leschamps & " FROM [" & Source & "].[" & Labase & "].[dbo]." & LaTable
         ' If the destination key column holds a NULL, NOT IN matches nothing and no row is copied.
         Requete = Requete & " where " & KeyField & " not in (select " & KeyField & " from " & Connect & ");"
 
-        ExecuteSQL(Source, Labase, Requete, 1800)
+        ExecuteSQL(Destination, Labase, Requete, 1800)
         Return LaTable & " > Synchro_Table)"
     End Function
 
