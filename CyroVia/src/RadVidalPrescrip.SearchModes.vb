@@ -492,6 +492,7 @@ Partial Public Class RadVidalPrescrip
         Dim strOID As Integer
 
 
+        If DataGridMolecule.CurrentRow Is Nothing Then Exit Sub
         strOID = CInt(DataGridMolecule.Item("Id", DataGridMolecule.CurrentRow.Index).Value)
         Charger_MedListDataSet("", "", strOID, "")
     End Sub
@@ -537,6 +538,7 @@ Partial Public Class RadVidalPrescrip
             Case System.Windows.Forms.Keys.Enter
 
                 e.SuppressKeyPress = True
+                If DataGridMolecule.CurrentRow Is Nothing Then Exit Sub
                 Oid = CInt(DataGridMolecule(0, DataGridMolecule.CurrentRow.Index).Value)
                 Charger_MedListDataSet("", "", Oid, "")
             Case Else
@@ -645,6 +647,7 @@ Partial Public Class RadVidalPrescrip
 
         ' The Vidal Expert id is numeric and goes through Integer. The BCB id is passed as text
         ' unchanged. Other bases do nothing.
+        If DataGridIndication.CurrentRow Is Nothing Then Exit Sub
         Select Case Gbl_Module.LaBaseHAS
 
             Case Gbl_Module.BaseHAS.BaseVidalExpert

@@ -88,13 +88,17 @@ Public Class EcranPrescriptionTests
 
    ''' <summary>
    ''' A name search shown in the screen's default order (by name, set by the first search): each row carries the
-   ''' marker of its own box. Enter in the grid before any search picks nothing.
+   ''' marker of its own box. Enter in the grid before any search, or in the grid of a substance search that found
+   ''' nothing, picks nothing.
    ''' </summary>
    <Fact>
    Sub RechercheParNom_MarqueurGeneriqueOuReferentDeChaqueLigne()
       Vidal()
       Using Ecran As New RadVidalPrescrip
          GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Ecran.DataGridMedList, {New KeyEventArgs(Keys.Enter)})
+         Ecran.txMolecule.Text = "zzz"
+         GetType(Control).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Ecran.txMolecule, {New KeyEventArgs(Keys.Z)})
+         GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Ecran.DataGridMolecule, {New KeyEventArgs(Keys.Enter)})
          Ecran.Charger_MedListDataSet("parac", "", 0, "")
          Ecran.Charger_MedListDataSet("parac", "", 0, "")
          Assert.Equal({"PARACÉTAMOL DÉMO 500 mg cp, boîte de 100 R", "PARACÉTAMOL DÉMO 500 mg cp, boîte de 16 R", "PARACÉTAMOL EXEMPLE 1 g cp, boîte de 8 0", "PARACÉTAMOL EXEMPLE 500 mg cp, boîte de 16 G"},
